@@ -1,0 +1,109 @@
+Imports Autodesk.AutoCAD.ApplicationServices
+Imports Autodesk.AutoCAD.DatabaseServices
+Imports Autodesk.AutoCAD.Runtime
+Imports Autodesk.AutoCAD.EditorInput
+Imports Autodesk.AutoCAD.Geometry
+Imports Autodesk.Civil.ApplicationServices
+Imports Autodesk.Civil.DatabaseServices
+
+Namespace TalbeTia
+Public Class SelectedObjectItem
+
+    Public oType As String
+    Public oOutputType As String
+    Public oName As String
+    Public oLayer As String
+    Public iCount As Integer
+    Public dMinElev As Double
+    Public dMaxElev As Double
+    Public InUse As Boolean
+
+End Class
+
+
+''' <summary>
+''' Orders entries by the numeric "|"-separated fields of LSOffs. Comparison starts at field 1 when
+''' there are two fields, at field 3 when there are five or six, and at field 0 otherwise. For
+''' example, "A|25.5" sorts after "A|3" because 25.5 &gt; 3.
+''' </summary>
+Public Class SortByLSOffs
+    Implements IComparable
+    Public LSOffs As String
+    Public ID As Integer
+
+    Public Function CompareTo(ByVal obj As Object) As Integer Implements System.IComparable.CompareTo
+        Dim lv1 As Double
+        Dim lv2 As Double
+
+        Dim scount1 As Integer = 0
+        Dim scount2 As Integer = 0
+
+
+        Dim n1 As SortByLSOffs
+        Dim n2 As SortByLSOffs
+
+        n1 = Me
+        ' Implicit cast: passing any object that is not a SortByLSOffs throws
+        ' InvalidCastException.
+        n2 = obj
+
+        Dim s1() As String
+        Dim s2() As String
+
+        s1 = n1.LSOffs.Split("|")
+        s2 = n2.LSOffs.Split("|")
+
+
+        Dim sID As Integer
+        Dim eID As Integer
+
+        Select Case s1.Length
+            Case 2
+                sID = 1
+                eID = 1
+            Case 5, 6
+                sID = 3
+                eID = 3
+        End Select
+
+        lv1 = s1(sID)
+        lv2 = s1(sID)
+
+        scount1 = s1.Length
+        scount2 = s2.Length
+
+        If scount1 > scount2 Then
+            eID = scount1
+        Else
+            eID = scount2
+        End If
+
+        Do While (sID < eID)
+            ' Each compared field must convert to Double, or the assignment throws. When an entry
+            ' has fewer fields, its last value read is reused for the missing ones.
+            If s1.Length > sID Then lv1 = s1(sID)
+            If s2.Length > sID Then lv2 = s2(sID)
+            sID += 1
+
+            Dim vll As Integer = lv1.CompareTo(lv2)
+
+            If vll <> 0 Then
+                Return vll
+
+            End If
+        Loop
+        Return 0
+    End Function
+
+
+End Class
+
+
+Public Class test
+    Public Shared Sub fFillCorridorComboList(ByVal combo As CheckedListBox)
+
+
+    End Sub
+End Class
+
+End Namespace

@@ -1,0 +1,100 @@
+Option Compare Text
+Imports Autodesk.AutoCAD.Runtime
+Imports Autodesk.AutoCAD.ApplicationServices
+Imports Autodesk.AutoCAD.DatabaseServices
+Imports Autodesk.AutoCAD.Geometry
+Imports Autodesk.Civil
+Imports Autodesk.Civil.ApplicationServices
+Imports Autodesk.Civil.DatabaseServices
+Imports errMsg = TalbeTia.Utils.ErrorHandling
+Imports AcadApp = Autodesk.AutoCAD.ApplicationServices.Application
+
+Namespace TalbeTia
+Public Class frmPointsByAlignmentStaOffset
+
+    ''' <summary>
+    ''' Once a file loads this stays True for the life of the form; nothing here resets it.
+    ''' </summary>
+    Private is_csvFileLoaded As Boolean
+    Private myFile As csvFile
+    Private myAlignment As Autodesk.Civil.DatabaseServices.Alignment
+
+    Private Sub cmdBrowse_Click(sender As Object, e As EventArgs) Handles cmdBrowse.Click
+        INIT_LoadCsvFile()
+    End Sub
+
+    Private Sub Command2_Click(sender As Object, e As EventArgs) Handles Command2.Click
+        Me.Close()
+    End Sub
+
+    Private Sub INIT_LoadCsvFile()
+        Dim frmGetFile As New frmGetFile
+        Cursor = Cursors.Default
+        frmGetFile.FileNameText = ""
+        frmGetFile.SelectedDirectory = ""
+        frmGetFile.FilesOfType = "csv files (*.csv)|*.csv|All files (*.*)|*.*"
+        frmGetFile.DialogTitle = "Find file..."
+        frmGetFile.FileDialogModeNum = 1 ' open dialog
+        frmGetFile.ShowDialog()
+        txtCSV.Text = frmGetFile.FileNameText
+
+        ' If the dialog is cancelled or the path does not exist, the previous file, grid and flag
+        ' are left as they were.
+        If Not IO.File.Exists(txtCSV.Text) Then Exit Sub
+        ' Read CSV file:
+        ' csvFile class.
+
+        myFile = New csvFile(txtCSV.Text)
+
+        DataGridView1.DataSource = myFile.getdt
+
+        Me.Text = "CSV READ: " & txtCSV.Text & ". Rows: " & myFile.getdt.Rows.Count & "  Columns: " & myFile.getdt.Columns.Count
+
+        is_csvFileLoaded = True
+
+    End Sub
+
+    Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
+
+        Me.Close()
+
+    End Sub
+
+    Private Sub DataGridView1_SelectionChanged(sender As Object, e As EventArgs) Handles DataGridView1.SelectionChanged
+        ' With no file loaded the grid has no rows, so this exit also keeps myFile from being read
+        ' while unset.
+        If DataGridView1.SelectedRows.Count <> 1 Then Exit Sub
+        Dim myIndex As Integer = DataGridView1.CurrentRow.Index
+
+        Me.Text = myFile.isValidInfo(myIndex)
+
+    End Sub
+
+    Private Sub frmPointsByAlignmentStaOffset_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Me.cmdOK.Enabled = False
+    End Sub
+
+
+    Private Sub ComboAlignment_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboAlignment.SelectedIndexChanged
+        Dim myAlignmentName As String = ComboAlignment.SelectedItem
+        ' A cleared selection gives Nothing, which compares equal to an empty string, so no lookup
+        ' is attempted.
+        If myAlignmentName = "" Then Exit Sub
+
+        ' The alignment is looked up before the isbBusy check, so myAlignment follows the
+        ' selection even while busy.
+        myAlignment = LoadAlignment(myAlignmentName)
+
+        If isbBusy Then Exit Sub
+
+        ' OK needs both a loaded file and a chosen alignment, and this is the only place it is
+        ' enabled.
+        If is_csvFileLoaded Then
+            Me.cmdOK.Enabled = True
+        Else
+            Me.cmdOK.Enabled = False
+        End If
+
+    End Sub
+End Class
+End Namespace

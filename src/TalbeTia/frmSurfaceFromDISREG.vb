@@ -1,0 +1,78 @@
+Option Compare Text
+
+Namespace TalbeTia
+''' <summary>
+''' Dialog for building a surface from boundary, distance and regularized files; the file text boxes
+''' and browse buttons start disabled in the designer.
+''' </summary>
+Public Class frmSurfaceFromDISREG
+
+    Private _tKey As String
+    Public Sub New()
+
+        ' This call is required by the designer.
+        InitializeComponent()
+
+        ' Add any initialization after the InitializeComponent() call.
+
+    End Sub
+
+    ''' <summary>
+    ''' Each file checkbox drives all three browse buttons together, so clearing any one box
+    ''' disables every button even while another box stays checked.
+    ''' </summary>
+    Private Sub chkBOU_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkBOU.CheckedChanged
+
+        If Me.chkBOU.Checked = True Then
+            Me.Button3.Enabled = True
+            Me.Button2.Enabled = True
+            Me.Button1.Enabled = True
+        Else
+            Me.Button3.Enabled = False
+            Me.Button2.Enabled = False
+            Me.Button1.Enabled = False
+        End If
+
+    End Sub
+
+    Private Sub chkDIS_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkDIS.CheckedChanged
+
+        If Me.chkDIS.Checked = True Then
+            Me.Button3.Enabled = True
+            Me.Button2.Enabled = True
+            Me.Button1.Enabled = True
+        Else
+            Me.Button3.Enabled = False
+            Me.Button2.Enabled = False
+            Me.Button1.Enabled = False
+        End If
+
+    End Sub
+
+    Private Sub chkReg_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkReg.CheckedChanged
+
+        If Me.chkReg.Checked = True Then
+            Me.Button3.Enabled = True
+            Me.Button2.Enabled = True
+            Me.Button1.Enabled = True
+        Else
+            Me.Button3.Enabled = False
+            Me.Button2.Enabled = False
+            Me.Button1.Enabled = False
+        End If
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+
+    End Sub
+
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+
+    End Sub
+
+End Class
+End Namespace
