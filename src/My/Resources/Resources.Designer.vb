@@ -19,22 +19,34 @@ Namespace My.Resources
         <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
         Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
             Get
-                Return Nothing
+                If Object.ReferenceEquals(resourceMan, Nothing) Then
+                    resourceMan = New Global.System.Resources.ResourceManager("My.Resources.Resources", GetType(Resources).Assembly)
+                End If
+                Return resourceMan
             End Get
         End Property
         
         <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
         Friend Property Culture() As Global.System.Globalization.CultureInfo
             Get
-                Return Nothing
+                Return resourceCulture
             End Get
             Set
+                resourceCulture = value
             End Set
         End Property
         
         Friend ReadOnly Property syvirex_ico0() As System.Drawing.Icon
             Get
-                Return Nothing
+                Dim obj As Object = ResourceManager.GetObject("syvirex_ico0", resourceCulture)
+                Return CType(obj, System.Drawing.Icon)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property sort_window1() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("sort_window1", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
             End Get
         End Property
     End Module

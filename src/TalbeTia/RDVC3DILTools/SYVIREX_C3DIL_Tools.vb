@@ -50,14 +50,51 @@ Namespace TalbeTia.RDVC3DILTools
 
     <CommandMethod("SYVIREX_MScale")>
     Public Sub MetricScale()
+        Dim ed As Editor = AcAp.DocumentManager.MdiActiveDocument.Editor
+        Dim opt As New PromptIntegerOptions(vbLf & "Scale 1:")
+        opt.AllowZero = False
+        opt.AllowNegative = False
+        Dim res As PromptIntegerResult = ed.GetInteger(opt)
+        If res.Status <> PromptStatus.OK Then
+            ed.WriteMessage(vbLf & "No scale given." & vbLf)
+            Exit Sub
+        End If
 
-
+        UnitsScaleFactor = res.Value / 1000
+        WriteScaleText()
     End Sub
 
     <CommandMethod("SYVIREX_MScale2")>
     Public Sub MetricScale2()
+        If UnitsScaleFactor = 0 Then
+            AcAp.DocumentManager.MdiActiveDocument.Editor.WriteMessage(vbLf & "No scale kept yet: run SYVIREX_MScale first." & vbLf)
+            Exit Sub
+        End If
+        WriteScaleText()
+    End Sub
 
+    ''' <summary>
+    ''' Writes "1:n" for the kept scale at a picked point, 2.5 drawing units high at 1:1000.
+    ''' </summary>
+    Private Sub WriteScaleText()
+        Dim doc As Document = AcAp.DocumentManager.MdiActiveDocument
+        Dim res As PromptPointResult = doc.Editor.GetPoint(vbLf & "Text position:")
+        If res.Status <> PromptStatus.OK Then
+            doc.Editor.WriteMessage(vbLf & "No point given." & vbLf)
+            Exit Sub
+        End If
 
+        Using tr As Transaction = doc.Database.TransactionManager.StartTransaction()
+            Dim bt As BlockTable = tr.GetObject(doc.Database.BlockTableId, OpenMode.ForRead)
+            Dim ms As BlockTableRecord = tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForWrite)
+            Dim txt As New DBText()
+            txt.Position = res.Value
+            txt.Height = 2.5 * UnitsScaleFactor
+            txt.TextString = "1:" & Math.Round(UnitsScaleFactor * 1000)
+            ms.AppendEntity(txt)
+            tr.AddNewlyCreatedDBObject(txt, True)
+            tr.Commit()
+        End Using
     End Sub
 #End Region
 
