@@ -84,17 +84,11 @@ Namespace TalbeTia.RDVC3DILTools
             Exit Sub
         End If
 
-        Using tr As Transaction = doc.Database.TransactionManager.StartTransaction()
-            Dim bt As BlockTable = tr.GetObject(doc.Database.BlockTableId, OpenMode.ForRead)
-            Dim ms As BlockTableRecord = tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForWrite)
-            Dim txt As New DBText()
-            txt.Position = res.Value
-            txt.Height = 2.5 * UnitsScaleFactor
-            txt.TextString = "1:" & Math.Round(UnitsScaleFactor * 1000)
-            ms.AppendEntity(txt)
-            tr.AddNewlyCreatedDBObject(txt, True)
-            tr.Commit()
-        End Using
+        Dim txt As New DBText()
+        txt.Position = res.Value
+        txt.Height = 2.5 * UnitsScaleFactor
+        txt.TextString = "1:" & Math.Round(UnitsScaleFactor * 1000)
+        AddToModelSpace(txt)
     End Sub
 #End Region
 
