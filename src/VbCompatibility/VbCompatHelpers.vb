@@ -45,7 +45,12 @@ Friend Module VbCompatHelpers
     ''' file when the caller passes no filter.
     ''' </summary>
     Public Function ShowFileOpenDialog(Optional ByVal n As String = "Select any file (*.*)|*.*") As String
-        Return Nothing
+        Dim frm As New TalbeTia.frmGetFile
+        frm.FilesOfType = n
+        frm.DialogTitle = "Open"
+        frm.FileDialogModeNum = 1
+        AcadApp.ShowModalDialog(frm)
+        Return frm.FileNameText
     End Function
 End Module
 End Namespace
