@@ -12,8 +12,8 @@ Partial Class GridBlockForm
     ''' <summary>
     ''' Nothing until a block button is clicked.
     ''' </summary>
-    Dim _Blockname As String
-    Dim _Cancel As Boolean
+    Friend _Blockname As String
+    Friend _Cancel As Boolean
 
     Private Sub ChkNorth_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Return

@@ -244,6 +244,7 @@ Namespace TalbeTia.RDVC3DILTools
     <CommandMethod("SYVIREX_ViewGridAnnot")>
     Public Sub ViewportCoordinatesGrid()
         Dim cls1_ViewportCoordinatesGrid As New cls1_ViewportCoordinatesGrid()
+        cls1_ViewportCoordinatesGrid.Draw()
 
     End Sub
 
