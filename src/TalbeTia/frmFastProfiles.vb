@@ -1,9 +1,18 @@
 Option Compare Text
 
 Imports Microsoft.VisualBasic
+Imports Autodesk.Civil.ApplicationServices
 
 Namespace TalbeTia
 Public Class frmFastProfiles
+
+    Private Sub frmFastProfiles_Load(ByVal n As Object, ByVal o As System.EventArgs) Handles MyBase.Load
+        For Each id In CivilApplication.ActiveDocument.GetSurfaceIds()
+            ComboSurf.Items.Add(CType(id.GetObject(Autodesk.AutoCAD.DatabaseServices.OpenMode.ForRead), Autodesk.Civil.DatabaseServices.Surface).Name)
+        Next
+        If ComboSurf.Items.Count > 0 Then ComboSurf.SelectedIndex = 0
+        test.fFillCorridorComboList(Me.lstBox1)
+    End Sub
 
     Private Sub Button1_Click(ByVal n As Object, ByVal o As System.EventArgs) Handles Button1.Click
 
@@ -21,6 +30,7 @@ Public Class frmFastProfiles
 
     Private Sub cmdOk_Click(ByVal n As Object, ByVal o As System.EventArgs) Handles cmdOk.Click
         ' Hide leaves the instance and its checked items intact for the next showing.
+        Me.DialogResult = DialogResult.OK
         Me.Hide()
     End Sub
 End Class

@@ -11,6 +11,7 @@ Imports Autodesk.AutoCAD.Geometry
 Imports AcGeom = Autodesk.AutoCAD.Geometry
 Imports Autodesk.AutoCAD.Colors
 Imports Autodesk.Civil.DataShortcuts
+Imports Autodesk.Civil.DatabaseServices
 Imports System.Windows
 
 Namespace TalbeTia.RDVC3DILTools
@@ -167,18 +168,142 @@ Namespace TalbeTia.RDVC3DILTools
     End Sub
 
 
+    ''' <summary>
+    ''' A station or an elevation as the texts and scripts write it.
+    ''' </summary>
+    Private Shared Function F2(ByVal v As Double) As String
+        Return v.ToString("0.00", Globalization.CultureInfo.InvariantCulture)
+    End Function
+
     <CommandMethod("SYVIREX_CLElev")>
     Public Sub CLElev()
+        Dim al As Alignment = PickObject(Of Alignment)("Select alignment:")
+        If al Is Nothing Then Exit Sub
+        Dim surf As Autodesk.Civil.DatabaseServices.Surface = PickObject(Of Autodesk.Civil.DatabaseServices.Surface)("Select surface:")
+        If surf Is Nothing Then Exit Sub
+        Dim res As PromptDoubleResult = ActiveEditor.GetDouble(New PromptDoubleOptions(vbLf & "Interval:") With {.AllowZero = False, .AllowNegative = False})
+        If res.Status <> PromptStatus.OK Then
+            ActiveEditor.WriteMessage(vbLf & "No interval given." & vbLf)
+            Exit Sub
+        End If
+        If strCLFolder = "" Then
+            Dim dwgFolder As String = AcAp.GetSystemVariable("DWGPREFIX")
+            Dim fres As PromptResult = ActiveEditor.GetString(New PromptStringOptions(vbLf & "Folder for script files <" & dwgFolder & ">:") With {.AllowSpaces = True, .DefaultValue = dwgFolder, .UseDefaultValue = True})
+            If fres.Status <> PromptStatus.OK Then
+                ActiveEditor.WriteMessage(vbLf & "No folder given." & vbLf)
+                Exit Sub
+            End If
+            strCLFolder = fres.StringResult
+        End If
+
+        Dim fileName As String = IO.Path.Combine(strCLFolder, al.Name & "_CL.scr")
+        Dim skipped As Integer = 0
+        lCounter1 = 0
+        clScriptWritter = New clWriteScriptFile(fileName)
+        For k As Integer = 0 To CInt(Math.Ceiling((al.EndingStation - al.StartingStation) / res.Value - 0.000001))
+            Dim x, y As Double
+            al.PointLocation(Math.Min(al.StartingStation + k * res.Value, al.EndingStation), 0, x, y)
+            Try
+                clScriptWritter.WriteText(New Point2d(x, y), 2.5, F2(surf.FindElevationAtXY(x, y)))
+                lCounter1 += 1
+            Catch ex As Autodesk.Civil.PointNotOnEntityException
+                skipped += 1
+            End Try
+        Next
+        clScriptWritter.Close()
+        ActiveEditor.WriteMessage(vbLf & lCounter1 & " elevations written to " & fileName & "; " & skipped & " stations off the surface." & vbLf)
     End Sub
 
     <CommandMethod("SYVIREX_FastProfiles")>
     Public Sub FastProfiles()
+        Dim frm As New frmFastProfiles
+        If AcAp.ShowModalDialog(frm) <> DialogResult.OK Then Exit Sub
+        Dim civDoc = Autodesk.Civil.ApplicationServices.CivilApplication.ActiveDocument
+        Dim surf As Autodesk.Civil.DatabaseServices.Surface = Nothing
+        For Each id As ObjectId In civDoc.GetSurfaceIds()
+            Dim s As Autodesk.Civil.DatabaseServices.Surface = id.GetObject(OpenMode.ForRead)
+            If s.Name = frm.ComboSurf.Text Then surf = s
+        Next
+        If surf Is Nothing OrElse frm.lstBox1.CheckedItems.Count = 0 Then
+            ActiveEditor.WriteMessage(vbLf & "No surface or no corridor chosen." & vbLf)
+            Exit Sub
+        End If
+
+        Dim made As Integer = 0, off As Integer = 0
+        For Each id As ObjectId In civDoc.CorridorCollection
+            Dim cor As Corridor = id.GetObject(OpenMode.ForRead)
+            If Not frm.lstBox1.CheckedItems.Contains(cor.Name) Then Continue For
+            For Each bl As Baseline In cor.Baselines
+                Dim pts As New Point3dCollection
+                For Each p As Point3d In CurveSampling.CurveSampler.GetSamplePoints(bl.AlignmentId)
+                    Try
+                        pts.Add(New Point3d(p.X, p.Y, surf.FindElevationAtXY(p.X, p.Y)))
+                    Catch ex As Autodesk.Civil.PointNotOnEntityException
+                        off += 1
+                    End Try
+                Next
+                If pts.Count < 2 Then Continue For
+                AddToModelSpace(New Polyline3d(Poly3dType.SimplePoly, pts, False))
+                made += 1
+            Next
+        Next
+        ActiveEditor.WriteMessage(vbLf & made & " 3D polylines drawn; " & off & " sampled points off the surface." & vbLf)
     End Sub
     <CommandMethod("SYVIREX_PLine2Plof")>
     Public Sub PLine2Plof()
+        Dim al As Alignment = PickObject(Of Alignment)("Select alignment:")
+        If al Is Nothing Then Exit Sub
+        Dim pl As Polyline3d = PickObject(Of Polyline3d)("Select 3D polyline:")
+        If pl Is Nothing Then Exit Sub
+        Dim pvis As New SortedList(Of Double, Double)
+        Dim skipped As Integer = 0
+        For i As Integer = 0 To CInt(pl.EndParam)
+            Dim p As Point3d = pl.GetPointAtParameter(i)
+            Dim sta, offset As Double
+            Try
+                al.StationOffset(p.X, p.Y, sta, offset)
+                pvis(sta) = p.Z
+            Catch ex As Autodesk.Civil.PointNotOnEntityException
+                skipped += 1
+            End Try
+        Next
+        If pvis.Count = 0 Then
+            ActiveEditor.WriteMessage(vbLf & "No vertex lies along the alignment." & vbLf)
+            Exit Sub
+        End If
+
+        Dim profName As String = al.Name & " Profile " & (al.GetProfileIds().Count + 1)
+        Using tr As Transaction = ActiveDatabase.TransactionManager.StartTransaction()
+            Dim prof As Profile = tr.GetObject(Profile.CreateByLayout(profName, al.ObjectId, al.LayerId, ObjectId.Null, ObjectId.Null), OpenMode.ForWrite)
+            For Each pvi In pvis
+                prof.PVIs.AddPVI(pvi.Key, pvi.Value)
+            Next
+            tr.Commit()
+        End Using
+        ActiveEditor.WriteMessage(vbLf & "Profile """ & profName & """ made with " & pvis.Count & " PVIs; " & skipped & " vertices off the alignment skipped." & vbLf)
     End Sub
     <CommandMethod("SYVIREX_SYVIREXJunctions")>
     Public Sub SYVIREXJunctions()
+        Dim ids As ObjectId() = SelectObjects("Select alignments:", "AECC_ALIGNMENT")
+        If ids.Length = 0 Then Exit Sub
+        Dim texts As New List(Of DBText)
+        For i As Integer = 0 To ids.Length - 2
+            Dim a As Alignment = ids(i).GetObject(OpenMode.ForRead)
+            For j As Integer = i + 1 To ids.Length - 1
+                Dim b As Alignment = ids(j).GetObject(OpenMode.ForRead)
+                Dim pts As New Point3dCollection
+                a.IntersectWith(b, Intersect.OnBothOperands, pts, IntPtr.Zero, IntPtr.Zero)
+                For Each p As Point3d In pts
+                    Dim staA, staB, offset As Double
+                    a.StationOffset(p.X, p.Y, staA, offset)
+                    b.StationOffset(p.X, p.Y, staB, offset)
+                    texts.Add(New DBText With {.Position = p, .Height = 2.5, .TextString = a.Name & " " & F2(staA) & " / " & b.Name & " " & F2(staB)})
+                    ActiveEditor.WriteMessage(vbLf & texts.Last().TextString)
+                Next
+            Next
+        Next
+        AddToModelSpace(texts.ToArray())
+        ActiveEditor.WriteMessage(vbLf & texts.Count & " junctions found." & vbLf)
     End Sub
 
     <CommandMethod("SYVIREX_RoadElevations")>
@@ -190,10 +315,45 @@ Namespace TalbeTia.RDVC3DILTools
     ''' </summary>
     <CommandMethod("SYVIREX_CrossSectionLabels", CommandFlags.UsePickSet)>
     Public Sub CrossSectionLabels()
+        Dim res As PromptSelectionResult = ActiveEditor.SelectImplied()
+        Dim ids As ObjectId() = If(res.Status = PromptStatus.OK, res.Value.GetObjectIds(), SelectObjects("Select sample lines:", "AECC_SAMPLE_LINE"))
+        If ids.Length = 0 Then Exit Sub
+        Dim texts As New List(Of DBText)
+        For Each id As ObjectId In ids
+            Dim sl As SampleLine = TryCast(id.GetObject(OpenMode.ForRead), SampleLine)
+            If sl IsNot Nothing Then texts.Add(New DBText With {.Position = sl.StartPoint, .Height = 2.5, .TextString = sl.Name & " " & F2(sl.Station)})
+        Next
+        AddToModelSpace(texts.ToArray())
+        ActiveEditor.WriteMessage(vbLf & texts.Count & " sample lines labelled." & vbLf)
     End Sub
 
     <CommandMethod("SYVIREX_Objects2Sections")>
     Public Sub Objects2Sections()
+        Dim al As Alignment = PickObject(Of Alignment)("Select alignment:")
+        If al Is Nothing Then Exit Sub
+        Dim ids As ObjectId() = SelectObjects("Select lines:", "LINE")
+        If ids.Length = 0 Then Exit Sub
+        Dim crossing As New List(Of Line)
+        For Each id As ObjectId In ids
+            Dim ln As Line = id.GetObject(OpenMode.ForRead)
+            Dim pts As New Point3dCollection
+            ln.IntersectWith(al, Intersect.OnBothOperands, pts, IntPtr.Zero, IntPtr.Zero)
+            If pts.Count > 0 Then crossing.Add(ln)
+        Next
+        If crossing.Count = 0 Then
+            ActiveEditor.WriteMessage(vbLf & "No line crosses the alignment." & vbLf)
+            Exit Sub
+        End If
+
+        Dim groupName As String = al.Name & " Sections " & (al.GetSampleLineGroupIds().Count + 1)
+        Using tr As Transaction = ActiveDatabase.TransactionManager.StartTransaction()
+            Dim groupId As ObjectId = SampleLineGroup.Create(groupName, al.ObjectId)
+            For i As Integer = 0 To crossing.Count - 1
+                SampleLine.Create("SL-" & (i + 1), groupId, New Point2dCollection({New Point2d(crossing(i).StartPoint.X, crossing(i).StartPoint.Y), New Point2d(crossing(i).EndPoint.X, crossing(i).EndPoint.Y)}))
+            Next
+            tr.Commit()
+        End Using
+        ActiveEditor.WriteMessage(vbLf & crossing.Count & " sample lines made in """ & groupName & """; " & (ids.Length - crossing.Count) & " lines do not cross the alignment." & vbLf)
     End Sub
 
     <CommandMethod("SYVIREX_SubAssemblieFillShow_on")>
