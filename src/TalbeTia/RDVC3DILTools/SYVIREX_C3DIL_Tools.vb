@@ -198,21 +198,19 @@ Namespace TalbeTia.RDVC3DILTools
 
     <CommandMethod("SYVIREX_SubAssemblieFillShow_on")>
     Public Sub SubAssemblieFillShow_On()
-
-
-
-
+        cls1_SubAssemblieVisibility.ChangeAll(Sub(sa) sa.FillVisible = True)
     End Sub
 
     <CommandMethod("SYVIREX_SubAssemblieFillShow_off")>
     Public Sub SubAssemblieFillShow_off()
-
+        cls1_SubAssemblieVisibility.ChangeAll(Sub(sa) sa.FillVisible = False)
     End Sub
 
 
     <CommandMethod("SYVIREX_SubAssemblieMarkerShow_on")>
     Public Sub SubAssemblieMarkerShow_On()
-
+        Dim cls1_SubAssemblieVisibility As New cls1_SubAssemblieVisibility
+        cls1_SubAssemblieVisibility.SetVisibility = True
     End Sub
 
     <CommandMethod("SYVIREX_SubAssemblieMarkerShow_off")>
@@ -226,6 +224,7 @@ Namespace TalbeTia.RDVC3DILTools
 
     <CommandMethod("SYVIREX_SubAssemblieLinks_bylayer")>
     Public Sub SubAssemblieLinks_bylayer()
+        cls1_SubAssemblieVisibility.ChangeAll(Sub(sa) sa.LinkColor = Autodesk.AutoCAD.Colors.Color.FromColorIndex(ColorMethod.ByLayer, 256))
     End Sub
 
     ''' <summary>
