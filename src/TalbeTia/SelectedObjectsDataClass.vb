@@ -18,6 +18,70 @@ Public Class SelectedObjectItem
     Public dMaxElev As Double
     Public InUse As Boolean
 
+    ''' <summary>
+    ''' The export kind, named as frmDISREGEXPORT1's boxes: ACPOINT, ACBLOCK, CIVILPOINT, 2DPOLY,
+    ''' 3DPOLY; "" for any other object.
+    ''' </summary>
+    Public Shared Function KindOf(ByVal obj As Object) As String
+        If TypeOf obj Is DBPoint Then Return "ACPOINT"
+        If TypeOf obj Is BlockReference Then Return "ACBLOCK"
+        If TypeOf obj Is CogoPoint Then Return "CIVILPOINT"
+        If TypeOf obj Is Polyline OrElse TypeOf obj Is Polyline2d Then Return "2DPOLY"
+        If TypeOf obj Is Polyline3d Then Return "3DPOLY"
+        Return ""
+    End Function
+
+    Public Shared Function KeyOf(ByVal obj As Object) As String
+        Return KindOf(obj) & " | " & obj.Layer
+    End Function
+
+    ''' <summary>
+    ''' A point's or block's position, or a polyline's vertices (a closed one ends at its start).
+    ''' </summary>
+    Public Shared Function PointsOf(ByVal obj As Object) As Point3dCollection
+        Dim pts As New Point3dCollection
+        Select Case KindOf(obj)
+            Case "CIVILPOINT" : pts.Add(obj.Location)
+            Case "ACPOINT", "ACBLOCK" : pts.Add(obj.Position)
+            Case "2DPOLY", "3DPOLY"
+                For i = 0 To CInt(obj.EndParam)
+                    pts.Add(obj.GetPointAtParameter(i))
+                Next
+        End Select
+        Return pts
+    End Function
+
+    ''' <summary>
+    ''' Groups the objects of the kinds listed (comma separated) by kind and layer, all in use: points
+    ''' and blocks go to REG, polylines to DIS.
+    ''' </summary>
+    Public Shared Function Group(ByVal ids() As ObjectId, ByVal kinds As String) As SortedList(Of String, SelectedObjectItem)
+        Dim list As New SortedList(Of String, SelectedObjectItem)
+        For Each id In ids
+            Dim obj As Object = id.GetObject(OpenMode.ForRead)
+            Dim kind = KindOf(obj)
+            If kind = "" OrElse Not kinds.Split(","c).Contains(kind) Then Continue For
+            If Not list.ContainsKey(KeyOf(obj)) Then list.Add(KeyOf(obj), New SelectedObjectItem With {.oType = kind, .oOutputType = If(kind.EndsWith("POLY"), "DIS", "REG"),
+                .oName = KeyOf(obj), .oLayer = obj.Layer, .dMinElev = Double.MaxValue, .dMaxElev = Double.MinValue, .InUse = True})
+            Dim item = list(KeyOf(obj))
+            item.iCount += 1
+            For Each p In PointsOf(obj)
+                item.dMinElev = Math.Min(item.dMinElev, p.Z)
+                item.dMaxElev = Math.Max(item.dMaxElev, p.Z)
+            Next
+        Next
+        Return list
+    End Function
+
+    ''' <summary>
+    ''' A REG row: a Civil 3D point by its name (or number) and raw description, other objects by the
+    ''' running number n and their layer.
+    ''' </summary>
+    Public Shared Function RegLine(ByVal obj As Object, ByVal n As Integer, ByVal p As Point3d, Optional ByVal numberFormat As String = "0.000") As String
+        If KindOf(obj) <> "CIVILPOINT" Then Return RegRow(n.ToString(), p, obj.Layer.Replace(" ", "_"), numberFormat)
+        Return RegRow(If(obj.PointName <> "", obj.PointName, obj.PointNumber.ToString()).Replace(" ", "_"), p, obj.RawDescription.Replace(" ", "_"), numberFormat)
+    End Function
+
 End Class
 
 

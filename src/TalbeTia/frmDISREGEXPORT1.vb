@@ -12,6 +12,10 @@ Public Class frmDISREGEXPORT1
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         ' Cleared on every OK so a filter from an earlier showing does not carry over.
         sFilterString = vbNullString
+        ' The kinds ticked whose output (REG for points and blocks, DIS for polylines) is ticked.
+        For Each c In New CheckBox() {chkACPOINT, chkACBLOCK, chkCIVILPOINT, chk2DPOLY, chk3DPOLY}
+            If c.Checked AndAlso If(c.Name.EndsWith("POLY"), chkDoDIS, chkDoREG).Checked Then sFilterString &= c.Name.Substring(3) & ","
+        Next
 
         isCancelled = False
 

@@ -107,11 +107,38 @@ Namespace TalbeTia.RDVC3DILTools
     ''' </summary>
     <CommandMethod("C3DILEXPORTREGDIS"), CommandMethod("SYVIREX_EXPORTREGDIS")>
     Public Sub C3DILEXPORTREGDIS()
-
+        Dim frm1 As New frmDISREGEXPORT1
+        AcAp.ShowModalDialog(frm1)
+        If frm1.isCancelled OrElse frm1.sFilterString = "" Then
+            ActiveEditor.WriteMessage(vbLf & "Nothing chosen to export." & vbLf)
+            Exit Sub
+        End If
+        Dim ids = SelectObjects("Select objects to export", "POINT,INSERT,AECC_COGO_POINT,LWPOLYLINE,POLYLINE")
+        Dim items = SelectedObjectItem.Group(ids, frm1.sFilterString)
+        If items.Count = 0 Then
+            ActiveEditor.WriteMessage(vbLf & "Nothing to export." & vbLf)
+            Exit Sub
+        End If
+        Dim frm2 As New frmDISREGEXPORT2
+        frm2.SelectedObjects(ids)
+        frm2.ExportSelectedItems(items)
+        AcAp.ShowModalDialog(frm2)
+        If frm2.isCancelled Then
+            ActiveEditor.WriteMessage(vbLf & "Nothing exported." & vbLf)
+        Else
+            ActiveEditor.WriteMessage(vbLf & frm2.iRegCount & " REG points and " & frm2.iDisCount & " DIS lines written." & vbLf)
+        End If
     End Sub
     <CommandMethod("MAKEDIS")>
     Public Sub C3DILMAKEDIS()
-
+        Dim ids = SelectObjects("Select points and polylines", "POINT,AECC_COGO_POINT,LWPOLYLINE,POLYLINE")
+        If ids.Length = 0 Then Exit Sub
+        Dim items As New SortedList(Of String, SelectedObjectItem)
+        Dim frm As New frmDISREGEXPORT3
+        frm.SelectedObjects(ids)
+        frm.ImportSelectedItems(items)
+        AcAp.ShowModalDialog(frm)
+        If items.Count = 0 Then ActiveEditor.WriteMessage(vbLf & "Nothing written." & vbLf)
     End Sub
     <CommandMethod("SYVIREX_Surface2Dis")>
     Public Sub Surface2Dis()
@@ -128,7 +155,22 @@ Namespace TalbeTia.RDVC3DILTools
 
     <CommandMethod("SYVIREX_PGroup2REG")>
     Public Sub PGroup2REG()
-
+        Dim civ = Autodesk.Civil.ApplicationServices.CivilApplication.ActiveDocument
+        Dim res = ActiveEditor.GetString(New PromptStringOptions(vbLf & "Point group name:") With {.AllowSpaces = True})
+        If res.Status <> PromptStatus.OK OrElse Not civ.PointGroups.Contains(res.StringResult) Then
+            ActiveEditor.WriteMessage(vbLf & "No such point group." & vbLf)
+            Exit Sub
+        End If
+        Dim fileName = AskFileName("Point group to REG", "REG files (*.reg)|*.reg", res.StringResult & ".reg", 2)
+        If fileName = "" Then Exit Sub
+        Dim group As Autodesk.Civil.DatabaseServices.PointGroup = civ.PointGroups(res.StringResult).GetObject(OpenMode.ForRead)
+        Dim rows As New List(Of String)
+        For Each n In group.GetPointNumbers()
+            Dim pt As Autodesk.Civil.DatabaseServices.CogoPoint = civ.CogoPoints.GetPointByPointNumber(n).GetObject(OpenMode.ForRead)
+            rows.Add(SelectedObjectItem.RegLine(pt, 0, pt.Location))
+        Next
+        IO.File.WriteAllLines(fileName, rows)
+        ActiveEditor.WriteMessage(vbLf & rows.Count & " points written to " & fileName & vbLf)
     End Sub
 
     <CommandMethod("C3DILPointsByAOE")>
