@@ -11,6 +11,7 @@ Namespace TalbeTia
 Public Class frmDisRegReader
 
     Private cTypeRegPreserves As String
+    Private iSkipped As Integer
 
     Private Sub cmdOK_Click(ByVal n As Object, ByVal o As System.EventArgs) Handles cmdOK.Click
 
@@ -35,6 +36,11 @@ Public Class frmDisRegReader
             Call RegtoObjects(Me.txtRegFile.Text, Itype, Me.ComboRegLayer.Text)
             tempString = tempString & "Prospector .REG file successfully imported" & vbCrLf
         End If
+        tempString = tempString & iSkipped & " line(s) skipped" & vbCrLf
+
+        modGeneral.SaveSetting("TalbeTia", "RegRed", "TypeRegPreserve", Me.cTypeRegPreserves)
+        modGeneral.SaveSetting("TalbeTia", "RegRed", "Reg File", Me.txtRegFile.Text)
+        modGeneral.SaveSetting("TalbeTia", "RegRed", "Dis File", Me.txtDisFile.Text)
 
         Me.Hide()
 
@@ -47,6 +53,14 @@ Public Class frmDisRegReader
         Dim cFile As String
 
         RDVsys.cAppPath = VB.Left(g_loggedOnPath, Len(g_loggedOnPath) - 7)
+
+        Using tr As Transaction = RDVC3DILTools.ActiveDatabase.TransactionManager.StartTransaction()
+            For Each id As ObjectId In CType(tr.GetObject(RDVC3DILTools.ActiveDatabase.LayerTableId, OpenMode.ForRead), LayerTable)
+                Me.ComboRegLayer.Items.Add(CType(tr.GetObject(id, OpenMode.ForRead), LayerTableRecord).Name)
+                Me.ComboDisLayer.Items.Add(CType(tr.GetObject(id, OpenMode.ForRead), LayerTableRecord).Name)
+            Next
+        End Using
+        Call optDis_Click(Me.optDisAs2DPoly, New System.EventArgs())
 
         cRec = modGeneral.GetSetting("TalbeTia", "RegRed", "TypeRegPreserve", "Point")
         ' Cleared here so that one of the two handlers below sets it. Any saved value other than
@@ -92,6 +106,16 @@ Public Class frmDisRegReader
         Me.cTypeRegPreserves = PtRegPreservePoint
     End Sub
 
+    Private Sub optDis_Click(ByVal n As Object, ByVal o As System.EventArgs) Handles optDisAs2DPoly.Click, optDisAs3DPoly.Click, optDisAsPoint.Click, optDisAsC3DPoint.Click
+        For Each opt As RadioButton In Me.Picture2.Controls
+            opt.Checked = opt Is n
+        Next
+    End Sub
+
+    Private Sub cmdCancel_Click(ByVal n As Object, ByVal o As System.EventArgs) Handles cmdCancel.Click
+        Me.Hide()
+    End Sub
+
     Private Sub Button2_Click(ByVal n As Object, ByVal o As System.EventArgs) Handles Button2.Click
 
         'open the file as diskfile
@@ -106,10 +130,12 @@ Public Class frmDisRegReader
         RDVsys.cAppPath = VB.Left(g_loggedOnPath, Len(g_loggedOnPath) - 7)
 
         If V7_Check_For_AutoCAD2008() = True Then
+            vFile = VbCompatibility.VbCompatHelpers.ShowFileOpenDialog("DIS files (*.dis)|*.dis")
+            If vFile = "" Then vFile = Nothing
             If vFile Is Nothing = True Then
                 Exit Sub
             End If
-            strFileName = vFile.name
+            strFileName = vFile
             Me.txtDisFile.Text = strFileName
             Call RemoveREGOBJILT()
         End If
@@ -122,15 +148,52 @@ Public Class frmDisRegReader
         RDVsys.cAppPath = VB.Left(g_loggedOnPath, Len(g_loggedOnPath) - 7)
 
         Dim InitDir As String = String.Empty
-
+        Dim cFile As String = VbCompatibility.VbCompatHelpers.ShowFileOpenDialog("REG files (*.reg)|*.reg")
+        If cFile <> "" Then Me.txtRegFile.Text = cFile
     End Sub
 
     Public Sub DistoObjects(ByRef cFileName As String, ByRef Itype As Short, Optional ByRef cLayer As String = "")
-
+        Dim lines As List(Of SurveyLine) = ReadDis(cFileName, iSkipped)
+        cLayer = RDVC3DILTools.EnsureLayer(cLayer)
+        Me.pb1.Maximum = lines.Count
+        For Each l As SurveyLine In lines
+            If Me.optDisAs3DPoly.Checked Then
+                AddOnLayer(New Polyline3d(Poly3dType.SimplePoly, l.Vertices, False), cLayer)
+            ElseIf Me.optDisAs2DPoly.Checked Then
+                AddOnLayer(New Polyline2d(Poly2dType.SimplePoly, l.Vertices, l.Vertices(0).Z, False, 0, 0, Nothing), cLayer)
+            Else
+                For Each p As Point3d In l.Vertices
+                    If Me.optDisAsPoint.Checked Then AddOnLayer(New DBPoint(p), cLayer) Else AddC3DPoint(p, "", "", cLayer)
+                Next
+            End If
+            Me.pb1.Value += 1
+        Next
     End Sub
 
     Public Sub RegtoObjects(ByRef cFileName As String, ByRef Itype As Short, Optional ByRef cLayer As String = "")
+        Dim points As List(Of SurveyPoint) = ReadReg(cFileName, iSkipped)
+        cLayer = RDVC3DILTools.EnsureLayer(cLayer)
+        Me.pb1.Maximum = points.Count
+        For Each sp As SurveyPoint In points
+            If Me.cTypeRegPreserves = PtRegPreserve3DPoint Then AddOnLayer(New DBPoint(sp.Location), cLayer) Else AddC3DPoint(sp.Location, sp.Name, sp.Code, cLayer)
+            Me.pb1.Value += 1
+        Next
+    End Sub
 
+    Private Sub AddOnLayer(ByVal ent As Entity, ByVal cLayer As String)
+        ent.Layer = cLayer
+        RDVC3DILTools.AddToModelSpace(ent)
+    End Sub
+
+    Private Sub AddC3DPoint(ByVal p As Point3d, ByVal cName As String, ByVal cCode As String, ByVal cLayer As String)
+        Dim id As ObjectId = Autodesk.Civil.ApplicationServices.CivilApplication.ActiveDocument.CogoPoints.Add(p, True)
+        Using tr As Transaction = RDVC3DILTools.ActiveDatabase.TransactionManager.StartTransaction()
+            Dim cp As Autodesk.Civil.DatabaseServices.CogoPoint = tr.GetObject(id, OpenMode.ForWrite)
+            cp.PointName = cName
+            cp.RawDescription = cCode
+            cp.Layer = cLayer
+            tr.Commit()
+        End Using
     End Sub
 
 End Class

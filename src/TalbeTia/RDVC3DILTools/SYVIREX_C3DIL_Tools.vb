@@ -99,6 +99,7 @@ Namespace TalbeTia.RDVC3DILTools
 
     <CommandMethod("SYVIREX_ImportDisReg")>
     Public Sub ImportDisReg()
+        AcAp.ShowModalDialog(New frmDisRegReader)
     End Sub
 
     ''' <summary>
