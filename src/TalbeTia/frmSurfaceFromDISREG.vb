@@ -7,7 +7,7 @@ Namespace TalbeTia
 ''' </summary>
 Public Class frmSurfaceFromDISREG
 
-    Private _tKey As String
+    Friend _tKey As String
     Public Sub New()
 
         ' This call is required by the designer.
@@ -63,15 +63,29 @@ Public Class frmSurfaceFromDISREG
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-
+        ChooseFile(txtRegFile, "REG files (*.reg)|*.reg")
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-
+        ChooseFile(txtDisFile, "DIS files (*.dis)|*.dis")
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        ChooseFile(txtBouFile, "BOU files (*.bou)|*.bou")
+    End Sub
 
+    ''' <summary>
+    ''' Fills the box with the file chosen; the first file chosen names the surface.
+    ''' </summary>
+    Private Sub ChooseFile(ByVal box As TextBox, ByVal filter As String)
+        Dim f As String = VbCompatibility.ShowFileOpenDialog(filter)
+        If f = "" Then Exit Sub
+        box.Text = f
+        If _tKey = "" Then _tKey = IO.Path.GetFileNameWithoutExtension(f)
+    End Sub
+
+    Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+        DialogResult = DialogResult.OK
     End Sub
 
 End Class

@@ -94,7 +94,34 @@ Namespace TalbeTia.RDVC3DILTools
 
     <CommandMethod("SYVIREX_SurfFromdisReg")>
     Public Sub SurfFromdisReg()
-
+        Dim frm As New frmSurfaceFromDISREG
+        If AcAp.ShowModalDialog(frm) <> DialogResult.OK OrElse frm._tKey = "" Then
+            ActiveEditor.WriteMessage(vbLf & "No surface built." & vbLf)
+            Exit Sub
+        End If
+        Dim skipped(2) As Integer
+        Dim regs As List(Of SurveyPoint) = If(frm.txtRegFile.Text = "", New List(Of SurveyPoint), ReadReg(frm.txtRegFile.Text, skipped(0)))
+        Dim lines As List(Of SurveyLine) = If(frm.txtDisFile.Text = "", New List(Of SurveyLine), ReadDis(frm.txtDisFile.Text, skipped(1)))
+        Dim bounds As List(Of SurveyLine) = If(frm.txtBouFile.Text = "", New List(Of SurveyLine), ReadDis(frm.txtBouFile.Text, skipped(2)))
+        Using tr As Transaction = ActiveDatabase.TransactionManager.StartTransaction()
+            Dim surf As Autodesk.Civil.DatabaseServices.TinSurface = tr.GetObject(Autodesk.Civil.DatabaseServices.TinSurface.Create(ActiveDatabase, frm._tKey), OpenMode.ForWrite)
+            surf.BuildOptions.UseMaximumTriangleLength = frm.chkMaxTriang.Checked AndAlso Val(frm.txtMaxTriang.Text) > 0
+            surf.BuildOptions.MaximumTriangleLength = Val(frm.txtMaxTriang.Text)
+            If regs.Count > 0 Then surf.AddVertices(New Point3dCollection(regs.Select(Function(p) p.Location).ToArray()))
+            ' The DIS lines and BOU boundaries become 3D polylines that stay in the drawing.
+            If lines.Count > 0 Then surf.BreaklinesDefinition.AddStandardBreaklines(New ObjectIdCollection(AddToModelSpace(lines.Select(Function(l) New Polyline3d(Poly3dType.SimplePoly, l.Vertices, False)).ToArray())), 1, 0, 0, 0)
+            If bounds.Count > 0 Then surf.BoundariesDefinition.AddBoundaries(New ObjectIdCollection(AddToModelSpace(bounds.Select(Function(l) New Polyline3d(Poly3dType.SimplePoly, l.Vertices, True)).ToArray())), 1, Autodesk.Civil.SurfaceBoundaryType.Outer, False)
+            Dim xs = surf.Vertices.Select(Function(v) v.Location.X).ToList(), ys = surf.Vertices.Select(Function(v) v.Location.Y).ToList()
+            If frm.chkZoom.Checked AndAlso xs.Count > 0 Then
+                Dim view As ViewTableRecord = ActiveEditor.GetCurrentView()
+                view.CenterPoint = New Point2d((xs.Min() + xs.Max()) / 2, (ys.Min() + ys.Max()) / 2)
+                view.Width = xs.Max() - xs.Min()
+                view.Height = ys.Max() - ys.Min()
+                ActiveEditor.SetCurrentView(view)
+            End If
+            ActiveEditor.WriteMessage(vbLf & "Surface " & surf.Name & ": " & surf.GetTriangles(False).Count & " triangles; " & skipped.Sum() & " file lines skipped." & vbLf)
+            tr.Commit()
+        End Using
     End Sub
 
     <CommandMethod("SYVIREX_ImportDisReg")>
@@ -115,15 +142,55 @@ Namespace TalbeTia.RDVC3DILTools
     End Sub
     <CommandMethod("SYVIREX_Surface2Dis")>
     Public Sub Surface2Dis()
+        Dim surf = PickObject(Of Autodesk.Civil.DatabaseServices.TinSurface)("Select a TIN surface:")
+        If surf Is Nothing Then Exit Sub
+        Dim fileName As String = AskFileName("DIS file", "DIS files (*.dis)|*.dis", surf.Name & ".dis", 2)
+        If fileName = "" Then Exit Sub
+        Dim rows As New List(Of String)
+        For Each t In surf.GetTriangles(False)
+            For Each v In {t.Vertex1, t.Vertex2, t.Vertex3}
+                rows.Add(DisRow(CStr(rows.Count \ 3 + 1), v.Location))
+            Next
+        Next
+        IO.File.WriteAllLines(fileName, rows)
+        ActiveEditor.WriteMessage(vbLf & rows.Count \ 3 & " triangles written to " & fileName & vbLf)
     End Sub
 
     <CommandMethod("SYVIREX_SurfaceBou")>
     Public Sub SurfaceBou()
-
+        Dim surf = PickObject(Of Autodesk.Civil.DatabaseServices.TinSurface)("Select a TIN surface:")
+        If surf Is Nothing Then Exit Sub
+        Dim fileName As String = AskFileName("BOU file", "BOU files (*.bou)|*.bou", surf.Name & ".bou", 2)
+        If fileName = "" Then Exit Sub
+        Dim rows As New List(Of String), n As Integer
+        For Each id As ObjectId In surf.ExtractBorder(Autodesk.Civil.SurfaceExtractionSettingsType.Model)
+            n += 1
+            Dim border As Polyline3d = id.GetObject(OpenMode.ForRead)
+            For i = 0 To CInt(border.EndParam) - 1
+                rows.Add(DisRow(CStr(n), border.GetPointAtParameter(i)))
+            Next
+        Next
+        IO.File.WriteAllLines(fileName, rows)
+        ActiveEditor.WriteMessage(vbLf & n & " border(s) written to " & fileName & vbLf)
     End Sub
     <CommandMethod("SYVIREX_SurfacePointsAnnotation1")>
     Public Sub SurfacePointsAnnotation1()
-
+        Dim surf = PickObject(Of Autodesk.Civil.DatabaseServices.TinSurface)("Select a TIN surface:")
+        If surf Is Nothing Then Exit Sub
+        Dim opt As New PromptDoubleOptions(vbLf & "Text height:")
+        opt.AllowZero = False
+        opt.AllowNegative = False
+        Dim res As PromptDoubleResult = ActiveEditor.GetDouble(opt)
+        If res.Status <> PromptStatus.OK Then
+            ActiveEditor.WriteMessage(vbLf & "No text height given." & vbLf)
+            Exit Sub
+        End If
+        Dim texts As New List(Of Entity)
+        For Each v In surf.Vertices
+            texts.Add(New DBText With {.Position = v.Location, .Height = res.Value, .TextString = v.Location.Z.ToString("0.00", Globalization.CultureInfo.InvariantCulture)})
+        Next
+        AddToModelSpace(texts.ToArray())
+        ActiveEditor.WriteMessage(vbLf & texts.Count & " elevations written." & vbLf)
     End Sub
 
     <CommandMethod("SYVIREX_PGroup2REG")>

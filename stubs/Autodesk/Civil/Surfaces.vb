@@ -142,17 +142,9 @@ Namespace Autodesk.Civil.DatabaseServices
             If z.Count < 3 Then Return
             Dim gf As New GeometryFactory()
             Dim sites = gf.CreateMultiPointFromCoords(all.Select(Function(p) New Coordinate(p.X, p.Y)).ToArray())
-            Dim polys As Geometry
-            If Breaklines.Count > 0 Then
-                Dim b As New ConformingDelaunayTriangulationBuilder With {.Tolerance = 0.000001}
-                b.SetSites(sites)
-                b.Constraints = gf.CreateMultiLineString(Breaklines.Where(Function(l) l.Count > 1).Select(Function(l) gf.CreateLineString(l.Select(Function(p) New Coordinate(p.X, p.Y)).ToArray())).ToArray())
-                polys = b.GetTriangles(gf)
-            Else
-                Dim b As New DelaunayTriangulationBuilder With {.Tolerance = 0.000001}
-                b.SetSites(sites)
-                polys = b.GetTriangles(gf)
-            End If
+            Dim builder As New DelaunayTriangulationBuilder With {.Tolerance = 0.000001}
+            builder.SetSites(sites)
+            Dim polys = Constrained(builder.GetSubdivision(), gf)
             Dim bounds = OuterBoundaries.Select(Function(l) gf.CreatePolygon(l.Select(Function(p) New Coordinate(p.X, p.Y)).Concat({New Coordinate(l(0).X, l(0).Y)}).ToArray())).ToList()
             For i = 0 To polys.NumGeometries - 1
                 Dim c = polys.GetGeometryN(i).Coordinates
