@@ -105,7 +105,7 @@ Friend Class DesignOptionsForm
     ''' Checking appends a "* COLORS" line to note text 4; unchecking clears the whole note, not
     ''' just that line.
     ''' </summary>
-    Private Sub chkDes_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkDes_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkDes.CheckStateChanged
         If Me.chkDes.CheckState = System.Windows.Forms.CheckState.Checked Then
 
             ThisDrawing.Textstring(4) = ThisDrawing.Textstring(4) & vbCrLf & "* COLORS"
@@ -120,7 +120,7 @@ Friend Class DesignOptionsForm
     ''' <summary>
     ''' Same rule as above, for note text 5.
     ''' </summary>
-    Private Sub chkExist_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkExist_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkExist.CheckStateChanged
         If Me.chkExist.CheckState = System.Windows.Forms.CheckState.Checked Then
 
             ThisDrawing.Textstring(5) = ThisDrawing.Textstring(5) & vbCrLf & "* COLORS"
@@ -135,7 +135,7 @@ Friend Class DesignOptionsForm
     ''' <summary>
     ''' Same rule as above, for note text 6.
     ''' </summary>
-    Private Sub chkDiff_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkDiff_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkDiff.CheckStateChanged
         If Me.chkDiff.CheckState = System.Windows.Forms.CheckState.Checked Then
 
             ThisDrawing.Textstring(6) = ThisDrawing.Textstring(6) & vbCrLf & "* COLORS"
@@ -147,12 +147,27 @@ Friend Class DesignOptionsForm
 
 	End Sub
 
-	Private Sub Command1_Click(ByVal n As System.Object, ByVal o As System.EventArgs)
+	''' <summary>
+	''' The visible "..." of the design frame: picks the design surface in the drawing.
+	''' </summary>
+	Private Sub Command1_Click(ByVal n As System.Object, ByVal o As System.EventArgs) Handles cmdPickBase.Click
 
         Dim objDocBase As Autodesk.AutoCAD.ApplicationServices.Document
 
 		objDocBase = ThisDrawing.Application.ActiveDocument
 
+		Dim s = TalbeTia.RDVC3DILTools.PickObject(Of Autodesk.Civil.DatabaseServices.Surface)("Select the design surface:")
+		If s IsNot Nothing Then comboDesign.Text = s.Name
+
+	End Sub
+
+	''' <summary>
+	''' Lists the drawing's TIN surfaces in both combos.
+	''' </summary>
+	Private Sub DesignOptionsForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+		Dim names = TinVolume.TinVolumeForm.SurfacesOf(GetType(Autodesk.Civil.DatabaseServices.TinSurface)).Select(Function(s) s.Name).ToArray()
+		comboDesign.Items.AddRange(names)
+		comboEG.Items.AddRange(names)
 	End Sub
 
 	Private Sub Command3_Click(ByVal n As System.Object, ByVal o As System.EventArgs)

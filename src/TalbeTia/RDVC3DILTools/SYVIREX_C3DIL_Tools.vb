@@ -183,6 +183,32 @@ Namespace TalbeTia.RDVC3DILTools
 
     <CommandMethod("SYVIREX_RoadElevations")>
     Public Sub RoadElevations()
+        Dim frm As New SurfaceDesignDialogs.DesignOptionsForm
+        AcAp.ShowModalDialog(frm)
+        Dim surfaces = TinVolume.TinVolumeForm.SurfacesOf(GetType(Autodesk.Civil.DatabaseServices.TinSurface))
+        Dim des = surfaces.FirstOrDefault(Function(s) s.Name = frm.comboDesign.Text)
+        Dim eg = surfaces.FirstOrDefault(Function(s) s.Name = frm.comboEG.Text)
+        If des Is Nothing OrElse eg Is Nothing Then
+            ActiveEditor.WriteMessage(vbLf & "Choose both the design and the existing surface." & vbLf)
+            Exit Sub
+        End If
+        Do
+            Dim res As PromptPointResult = ActiveEditor.GetPoint(vbLf & "Point for the levels (Enter to end):")
+            If res.Status <> PromptStatus.OK Then Exit Do
+            Dim dz, ez As Double
+            Try
+                dz = des.FindElevationAtXY(res.Value.X, res.Value.Y)
+                ez = eg.FindElevationAtXY(res.Value.X, res.Value.Y)
+            Catch ex As Autodesk.Civil.PointNotOnEntityException
+                ActiveEditor.WriteMessage(vbLf & "The point is off a surface." & vbLf)
+                Continue Do
+            End Try
+            Dim values As New List(Of String)
+            If frm.chkDes.Checked Then values.Add(Format(dz, "0.00"))
+            If frm.chkExist.Checked Then values.Add(Format(ez, "0.00"))
+            If frm.chkDiff.Checked Then values.Add(Format(dz - ez, "0.00"))
+            GridTools.GridSettingsForm.WriteValues(res.Value, 0, "0", values)
+        Loop
     End Sub
 
     ''' <summary>
@@ -233,12 +259,17 @@ Namespace TalbeTia.RDVC3DILTools
     ''' </summary>
     <CommandMethod("SYVIREX_TINVolumeGridAnnon"), CommandMethod("SYVIREX_CompVolGridAnnot")>
     Public Sub CompVolGridAnnot()
+        AcAp.ShowModalDialog(New GridTools.GridSettingsForm)
     End Sub
     <CommandMethod("SYVIREX_CompVolAnnot"), CommandMethod("SYVIREX_TINVolumeTriangAnnon")>
     Public Sub CompVolAnnot()
+        AcAp.ShowModalDialog(New TinVolume.TinVolumeForm)
     End Sub
     <CommandMethod("SYVIREX_GRIDVolumeGridAnnon"), CommandMethod("SYVIREX_GridAnnot")>
     Public Sub GridVolumeSurfaceAnnot()
+        Dim frm As New GridTools.GridSettingsForm
+        frm.VolumeType = GetType(Autodesk.Civil.DatabaseServices.GridVolumeSurface)
+        AcAp.ShowModalDialog(frm)
     End Sub
 
     <CommandMethod("SYVIREX_ViewGridAnnot")>
