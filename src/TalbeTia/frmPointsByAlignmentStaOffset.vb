@@ -55,7 +55,26 @@ Public Class frmPointsByAlignmentStaOffset
     End Sub
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
-
+        Dim dt As DataTable = myFile.getdt
+        Dim made As Integer = 0
+        pb1.Maximum = dt.Rows.Count
+        Using tr As Transaction = AcadApp.DocumentManager.MdiActiveDocument.Database.TransactionManager.StartTransaction()
+            For i = 0 To dt.Rows.Count - 1
+                pb1.Value = i + 1
+                Dim east, north As Double
+                If myFile.isValidInfo(i).Contains(csvFile.NotValid) Then Continue For
+                Try
+                    myAlignment.PointLocation(Val(dt.Rows(i)(1)), Val(dt.Rows(i)(2)), east, north)
+                Catch ex As PointNotOnEntityException
+                    Continue For
+                End Try
+                Dim pt As CogoPoint = tr.GetObject(CivilApplication.ActiveDocument.CogoPoints.Add(New Point3d(east, north, Val(dt.Rows(i)(3))), dt.Rows(i)(4), True), OpenMode.ForWrite)
+                pt.PointName = dt.Rows(i)(0)
+                made += 1
+            Next
+            tr.Commit()
+        End Using
+        AcadApp.DocumentManager.MdiActiveDocument.Editor.WriteMessage(vbLf & made & " points made, " & dt.Rows.Count - made & " rows left out." & vbLf)
         Me.Close()
 
     End Sub
@@ -72,6 +91,9 @@ Public Class frmPointsByAlignmentStaOffset
 
     Private Sub frmPointsByAlignmentStaOffset_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.cmdOK.Enabled = False
+        For Each id As ObjectId In CivilApplication.ActiveDocument.GetAlignmentIds()
+            ComboAlignment.Items.Add(CType(id.GetObject(OpenMode.ForRead), Alignment).Name)
+        Next
     End Sub
 
 

@@ -14,6 +14,7 @@ Public Class frmRotatePointsByObjects
     ''' be shown again.
     ''' </summary>
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
+        Me.DialogResult = DialogResult.OK
         Me.Hide()
     End Sub
 
@@ -25,7 +26,21 @@ Public Class frmRotatePointsByObjects
 
     End Sub
 
-    Private Function setPropertyPoints(ByVal myTrans As Autodesk.AutoCAD.DatabaseServices.Transaction, ByRef myCogoPoint As Autodesk.Civil.DatabaseServices.CogoPoint, ByVal myEntities As ObjectId()) As Boolean
+    ''' <summary>
+    ''' Turns the point to the direction of the nearest object at the point of it closest to the
+    ''' point; False when there is no object.
+    ''' </summary>
+    Friend Function setPropertyPoints(ByVal myTrans As Autodesk.AutoCAD.DatabaseServices.Transaction, ByRef myCogoPoint As Autodesk.Civil.DatabaseServices.CogoPoint, ByVal myEntities As ObjectId()) As Boolean
+        Dim pt As New Point3d(myCogoPoint.Easting, myCogoPoint.Northing, 0)
+        Dim nearest As Curve = Nothing
+        Dim q As Point3d
+        For Each id In myEntities
+            Dim c As Curve = myTrans.GetObject(id, OpenMode.ForRead)
+            Dim cq = c.GetClosestPointTo(pt, False)
+            If nearest Is Nothing OrElse cq.DistanceTo(pt) < q.DistanceTo(pt) Then nearest = c : q = cq
+        Next
+        If nearest Is Nothing Then Return False
+        myCogoPoint.MarkerRotation = Utility.AngleFromXAxis(q, q + nearest.GetFirstDerivative(q))
         Return True
     End Function
 

@@ -12,6 +12,7 @@ Public Class frmRotatePointsbyAlignment
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
         ' OK and Cancel both only hide the form, so its combo selections stay readable afterwards.
+        Me.DialogResult = DialogResult.OK
         Me.Hide()
     End Sub
 

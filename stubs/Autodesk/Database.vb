@@ -305,7 +305,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         End Function
         ''' <summary>Reads a drawing file (the plain text layout of DrawingFile) into this drawing.</summary>
         Public Sub ReadDwgFile(fileName As String, mode As IO.FileShare, allowCPConversion As Boolean, password As String)
-            Filename = IO.Path.GetFullPath(fileName)
+            Me.Filename = IO.Path.GetFullPath(fileName)
             DrawingFile.Read(Me, IO.File.ReadAllLines(fileName))
         End Sub
         Public Sub Dispose() Implements IDisposable.Dispose

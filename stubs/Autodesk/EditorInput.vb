@@ -367,7 +367,7 @@ Namespace Autodesk.AutoCAD.EditorInput
                     Console.WriteLine(options.RejectMessage)
                 Else
                     Dim c = TryCast(e, Curve)
-                    Return New PromptEntityResult With {.Status = PromptStatus.OK, .ObjectId = e.ObjectId, .PickedPoint = If(c Is Nothing, Point3d.Origin, c.StartPoint)}
+                    Return New PromptEntityResult With {.Status = PromptStatus.OK, .ObjectId = e.ObjectId, .PickedPoint = If(c Is Nothing OrElse c.Pieces().Count = 0, Point3d.Origin, c.StartPoint)}
                 End If
             Loop
         End Function

@@ -133,7 +133,7 @@ Namespace TalbeTia.RDVC3DILTools
 
     <CommandMethod("C3DILPointsByAOE")>
     Public Sub PointsByAoe()
-
+        AcAp.ShowModalDialog(New frmPointsByAlignmentStaOffset)
     End Sub
 
     ''' <summary>
@@ -141,29 +141,139 @@ Namespace TalbeTia.RDVC3DILTools
     ''' </summary>
     <CommandMethod("C3DILReportPointsByAlingment"), CommandMethod("PRBA")>
     Public Sub C3DILPoRrep_LS_Offs()
+        Dim al = PickObject(Of Autodesk.Civil.DatabaseServices.Alignment)("Select alignment:")
+        If al Is Nothing Then Exit Sub
+        Dim ids = SelectObjects("Select Civil 3D points:", "AECC_COGO_POINT")
+        If ids.Length = 0 Then Exit Sub
+        Dim fileName = AskFileName("Report file", "Text files (*.txt)|*.txt", al.Name & ".txt", 2)
+        If fileName = "" Then Exit Sub
 
+        Dim entries As New List(Of SortByLSOffs)
+        Dim offLines As New List(Of String)
+        For Each id In ids
+            Dim p As Autodesk.Civil.DatabaseServices.CogoPoint = id.GetObject(OpenMode.ForRead)
+            Dim pName = If(p.PointName <> "", p.PointName, CStr(p.PointNumber))
+            Dim sta, off As Double
+            Try
+                al.StationOffset(p.Easting, p.Northing, sta, off)
+                entries.Add(New SortByLSOffs With {.LSOffs = String.Join("|", pName, MessageFormatting.FormatMessage(0, "|", p.Easting, p.Northing, sta, off))})
+            Catch ex As Autodesk.Civil.PointNotOnEntityException
+                offLines.Add(MessageFormatting.FormatMessage(12, " ", pName, p.Easting, p.Northing, "off the alignment"))
+            End Try
+        Next
+        entries.Sort()
+        Dim lines As New List(Of String) From {MessageFormatting.FormatMessage(12, " ", "Point", "Easting", "Northing", "Station", "Offset")}
+        lines.AddRange(entries.Select(Function(x) MessageFormatting.FormatMessage(12, " ", x.LSOffs.Split("|"c))))
+        lines.AddRange(offLines)
+        IO.File.WriteAllLines(fileName, lines)
+        ActiveEditor.WriteMessage(vbLf & String.Join(vbLf, lines) & vbLf & "Report written to " & fileName & vbLf)
     End Sub
 
 
     <CommandMethod("C3DILPointsVSSurfaceCompare")>
     Public Sub PointAndSurfaceElevation()
+        Dim surf = PickObject(Of Autodesk.Civil.DatabaseServices.Surface)("Select surface:")
+        If surf Is Nothing Then Exit Sub
+        Dim ids = SelectObjects("Select Civil 3D points:", "AECC_COGO_POINT")
+        If ids.Length = 0 Then Exit Sub
+        Dim fileName = AskFileName("Report file", "Text files (*.txt)|*.txt", surf.Name & ".txt", 2)
+        If fileName = "" Then Exit Sub
 
+        Dim diffs As New List(Of Double)
+        Dim lines As New List(Of String) From {MessageFormatting.FormatMessage(12, " ", "Point", "Easting", "Northing", "Point elev", "Surface", "Difference")}
+        For Each id In ids
+            Dim p As Autodesk.Civil.DatabaseServices.CogoPoint = id.GetObject(OpenMode.ForRead)
+            Dim pName = If(p.PointName <> "", p.PointName, CStr(p.PointNumber))
+            Try
+                Dim z = surf.FindElevationAtXY(p.Easting, p.Northing)
+                diffs.Add(p.Elevation - z)
+                lines.Add(MessageFormatting.FormatMessage(12, " ", pName, p.Easting, p.Northing, p.Elevation, z, p.Elevation - z))
+            Catch ex As Autodesk.Civil.PointNotOnEntityException
+                lines.Add(MessageFormatting.FormatMessage(12, " ", pName, p.Easting, p.Northing, p.Elevation, "off the surface"))
+            End Try
+        Next
+        If diffs.Count > 0 Then lines.Add(MessageFormatting.FormatMessage(0, " ", "Largest difference", diffs.Max(), "smallest", diffs.Min(), "mean", diffs.Average()))
+        IO.File.WriteAllLines(fileName, lines)
+        ActiveEditor.WriteMessage(vbLf & String.Join(vbLf, lines) & vbLf & "Report written to " & fileName & vbLf)
     End Sub
 
     <CommandMethod("C3DILRotatePointsByObjects")>
     Public Sub RotatePointsByObjects()
+        Dim ids = SelectObjects("Select lines, arcs or polylines:", "LINE,ARC,LWPOLYLINE,POLYLINE")
+        If ids.Length = 0 Then Exit Sub
+        Dim civ = Autodesk.Civil.ApplicationServices.CivilApplication.ActiveDocument
+        Dim frm As New frmRotatePointsByObjects
+        For Each gid In civ.PointGroups
+            frm.comboPointGroups.Items.Add(CType(gid.GetObject(OpenMode.ForRead), Autodesk.Civil.DatabaseServices.PointGroup).Name)
+        Next
+        If AcAp.ShowModalDialog(frm) <> DialogResult.OK OrElse Not civ.PointGroups.Contains(frm.comboPointGroups.Text) Then
+            ActiveEditor.WriteMessage(vbLf & "No point group chosen." & vbLf)
+            Exit Sub
+        End If
+        Dim n As Integer = 0
+        Using tr As Transaction = ActiveDatabase.TransactionManager.StartTransaction()
+            Dim g As Autodesk.Civil.DatabaseServices.PointGroup = tr.GetObject(civ.PointGroups(frm.comboPointGroups.Text), OpenMode.ForRead)
+            For Each pn As UInteger In g.GetPointNumbers()
+                Dim p As Autodesk.Civil.DatabaseServices.CogoPoint = tr.GetObject(civ.CogoPoints.GetPointByPointNumber(pn), OpenMode.ForWrite)
+                If frm.setPropertyPoints(tr, p, ids) Then n += 1
+            Next
+            tr.Commit()
+        End Using
+        ActiveEditor.WriteMessage(vbLf & n & " points turned." & vbLf)
     End Sub
 
     <CommandMethod("C3DILRotatePointsByAlignment")>
     Public Sub RotatePointsByAlignment()
-
+        Dim civ = Autodesk.Civil.ApplicationServices.CivilApplication.ActiveDocument
+        Dim frm As New frmRotatePointsbyAlignment
+        For Each aid In civ.GetAlignmentIds()
+            frm.ComboAlign.Items.Add(CType(aid.GetObject(OpenMode.ForRead), Autodesk.Civil.DatabaseServices.Alignment).Name)
+        Next
+        For Each gid In civ.PointGroups
+            frm.comboPointGroups.Items.Add(CType(gid.GetObject(OpenMode.ForRead), Autodesk.Civil.DatabaseServices.PointGroup).Name)
+        Next
+        Dim al = If(AcAp.ShowModalDialog(frm) = DialogResult.OK, LoadAlignment(frm.ComboAlign.Text), Nothing)
+        If al Is Nothing OrElse Not civ.PointGroups.Contains(frm.comboPointGroups.Text) Then
+            ActiveEditor.WriteMessage(vbLf & "No alignment or point group chosen." & vbLf)
+            Exit Sub
+        End If
+        Dim n As Integer = 0, offCount As Integer = 0
+        Using tr As Transaction = ActiveDatabase.TransactionManager.StartTransaction()
+            Dim g As Autodesk.Civil.DatabaseServices.PointGroup = tr.GetObject(civ.PointGroups(frm.comboPointGroups.Text), OpenMode.ForRead)
+            For Each pn As UInteger In g.GetPointNumbers()
+                Dim p As Autodesk.Civil.DatabaseServices.CogoPoint = tr.GetObject(civ.CogoPoints.GetPointByPointNumber(pn), OpenMode.ForWrite)
+                Dim sta, off, east, north As Double
+                Try
+                    al.StationOffset(p.Easting, p.Northing, sta, off)
+                Catch ex As Autodesk.Civil.PointNotOnEntityException
+                    offCount += 1
+                    Continue For
+                End Try
+                al.PointLocation(sta, 0, east, north)
+                Dim q As New Point3d(east, north, 0)
+                p.MarkerRotation = Utility.AngleFromXAxis(q, q + al.GetFirstDerivative(q))
+                n += 1
+            Next
+            tr.Commit()
+        End Using
+        ActiveEditor.WriteMessage(vbLf & n & " points turned, " & offCount & " off the alignment left as they were." & vbLf)
     End Sub
 
     <CommandMethod("SYVIREX_ConvertAxis")>
     Public Sub ConvertAxis()
-
-
-
+        Dim pl = PickObject(Of Polyline)("Select polyline:")
+        If pl Is Nothing Then Exit Sub
+        Dim res = ActiveEditor.GetString(New PromptStringOptions(vbLf & "Alignment name:") With {.AllowSpaces = True})
+        If res.Status <> PromptStatus.OK OrElse res.StringResult = "" Then
+            ActiveEditor.WriteMessage(vbLf & "No name given." & vbLf)
+            Exit Sub
+        End If
+        Using tr As Transaction = ActiveDatabase.TransactionManager.StartTransaction()
+            Dim opt As New Autodesk.Civil.DatabaseServices.PolylineOptions With {.PlineId = pl.ObjectId}
+            Autodesk.Civil.DatabaseServices.Alignment.Create(Autodesk.Civil.ApplicationServices.CivilApplication.ActiveDocument, opt, res.StringResult, ObjectId.Null, pl.LayerId, ObjectId.Null, ObjectId.Null)
+            tr.Commit()
+        End Using
+        ActiveEditor.WriteMessage(vbLf & "Alignment " & res.StringResult & " made." & vbLf)
     End Sub
 
 

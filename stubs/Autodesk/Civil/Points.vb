@@ -30,7 +30,7 @@ Namespace Autodesk.Civil.DatabaseServices
             End Get
         End Property
         Friend Overrides Function Describe() As String
-            Return PointNumber & " " & DrawingFile.Str(PointName) & " " & DrawingFile.Pt(Location) & " " & DrawingFile.Str(RawDescription)
+            Return PointNumber & " " & DrawingFile.Str(PointName) & " " & DrawingFile.Pt(Location) & " " & DrawingFile.Str(RawDescription) & If(MarkerRotation <> 0, " rotation=" & DrawingFile.Num(MarkerRotation), "")
         End Function
         ''' <summary>COGOPOINT number "name" x,y,z ["description"]</summary>
         Friend Shared Function FromFile(a As DrawingArgs, db As Database) As DBObject
