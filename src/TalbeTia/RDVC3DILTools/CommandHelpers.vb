@@ -69,10 +69,17 @@ Public Module CommandHelpers
     ''' Adds the entities to model space in one transaction and gives back their ids.
     ''' </summary>
     Public Function AddToModelSpace(ByVal ParamArray entities() As Entity) As ObjectId()
+        Return AddToSpace(BlockTableRecord.ModelSpace, entities)
+    End Function
+
+    ''' <summary>
+    ''' Adds the entities to the named space (model or paper) in one transaction.
+    ''' </summary>
+    Public Function AddToSpace(ByVal spaceName As String, ByVal entities() As Entity) As ObjectId()
         Dim ids As New List(Of ObjectId)
         Using tr As Transaction = ActiveDatabase.TransactionManager.StartTransaction()
             Dim bt As BlockTable = tr.GetObject(ActiveDatabase.BlockTableId, OpenMode.ForRead)
-            Dim ms As BlockTableRecord = tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForWrite)
+            Dim ms As BlockTableRecord = tr.GetObject(bt(spaceName), OpenMode.ForWrite)
             For Each ent In entities
                 ids.Add(ms.AppendEntity(ent))
                 tr.AddNewlyCreatedDBObject(ent, True)

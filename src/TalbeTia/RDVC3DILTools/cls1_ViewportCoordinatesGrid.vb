@@ -51,7 +51,7 @@ Public Class cls1_ViewportCoordinatesGrid
                 ents.Add(New DBText With {.Position = New Point3d(x + TextHeight / 2, y - TextHeight * 1.5, 0), .Height = TextHeight, .TextString = "N=" & Coordinate(n)})
             Next
         Next
-        AddToPaperSpace(ents)
+        AddToSpace(BlockTableRecord.PaperSpace, ents.ToArray())
         ActiveEditor.WriteMessage(vbLf & ents.Count \ 4 & " grid crosses drawn." & vbLf)
     End Sub
 
@@ -78,19 +78,7 @@ Public Class cls1_ViewportCoordinatesGrid
             ActiveEditor.WriteMessage(vbLf & "No point given." & vbLf)
             Exit Sub
         End If
-        AddToPaperSpace(New List(Of Entity) From {New BlockReference(res.Value, blockId)})
-    End Sub
-
-    Private Sub AddToPaperSpace(ByVal ents As List(Of Entity))
-        Using tr As Transaction = ActiveDatabase.TransactionManager.StartTransaction()
-            Dim bt As BlockTable = tr.GetObject(ActiveDatabase.BlockTableId, OpenMode.ForRead)
-            Dim ps As BlockTableRecord = tr.GetObject(bt(BlockTableRecord.PaperSpace), OpenMode.ForWrite)
-            For Each ent In ents
-                ps.AppendEntity(ent)
-                tr.AddNewlyCreatedDBObject(ent, True)
-            Next
-            tr.Commit()
-        End Using
+        AddToSpace(BlockTableRecord.PaperSpace, {New BlockReference(res.Value, blockId)})
     End Sub
 End Class
 End Namespace
