@@ -664,9 +664,9 @@ Partial Class GridSettingsForm
         Me.Controls.Add(Me._Label1_2)
         Me.Controls.Add(Me._Label1_1)
         Me.Controls.Add(Me._Label1_0)
-        Me.Controls.Add(Me.Frame1)
         Me.Controls.Add(Me.cmdOK)
         Me.Controls.Add(Me.Command2)
+        Me.Controls.Add(Me.Frame1)
         Me.Cursor = System.Windows.Forms.Cursors.Default
         Me.ForeColor = System.Drawing.SystemColors.Desktop
         Me.Location = New System.Drawing.Point(85, 109)

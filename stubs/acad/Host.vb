@@ -45,6 +45,7 @@ Namespace Acad
         Public Shared Sub NetLoad(path As String)
             Dim asm = Assembly.LoadFrom(IO.Path.GetFullPath(path))
             If Not Loaded.Add(asm) Then Return
+            If Loaded.Count = 1 Then AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf BesidePlugins
             For Each t In asm.GetTypes()
                 If GetType(IExtensionApplication).IsAssignableFrom(t) AndAlso Not t.IsAbstract Then
                     Dim ext = CType(Activator.CreateInstance(t), IExtensionApplication)
@@ -59,6 +60,15 @@ Namespace Acad
             Next
             Console.WriteLine("Loaded " & IO.Path.GetFileName(path) & ": " & Commands.Count & " commands")
         End Sub
+
+        ''' <summary>An assembly a plug-in needs is looked for beside the loaded plug-ins, by name.</summary>
+        Private Shared Function BesidePlugins(sender As Object, e As ResolveEventArgs) As Assembly
+            Dim fileName As String = (New AssemblyName(e.Name)).Name & ".dll"
+            For Each folder In Loaded.Select(Function(a) IO.Path.GetDirectoryName(a.Location)).Distinct()
+                If IO.File.Exists(IO.Path.Combine(folder, fileName)) Then Return Assembly.LoadFrom(IO.Path.Combine(folder, fileName))
+            Next
+            Return Nothing
+        End Function
 
         Public Shared Sub Unload()
             For Each ext In Extensions
