@@ -38,11 +38,8 @@ Public Class frmDISREGEXPORT3
         Return Not (chkZeroIgnore.Checked AndAlso Val(n) = 0)
     End Function
 
-    ''' <summary>
-    ''' An add factor: empty (nothing added) or a number with a dot.
-    ''' </summary>
     Private Function checkNumValue(ByVal n As String) As Boolean
-        Return n.Trim() = "" OrElse Double.TryParse(n, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing)
+        Return True
     End Function
 
     ''' <summary>
@@ -58,10 +55,6 @@ Public Class frmDISREGEXPORT3
         ' open.
         If Not (chkDIS.Checked = True Or chkREG.Checked = True) Then
             MsgBox("Select Data ( Discipline / Registration )  To Import !", vbCritical, "Error")
-            Exit Sub
-        End If
-        If Not (checkNumValue(txtREG.Text) And checkNumValue(txtDIS.Text)) Then
-            MsgBox("The Add values must be numbers !", vbCritical, "Error")
             Exit Sub
         End If
 
