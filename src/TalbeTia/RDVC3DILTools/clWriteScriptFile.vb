@@ -1,7 +1,9 @@
 Imports Autodesk.AutoCAD.Geometry
 
 Namespace TalbeTia.RDVC3DILTools
-' <summary>Writes AutoCAD script files.</summary>
+''' <summary>
+''' Writes AutoCAD script files.
+''' </summary>
 Public Class clWriteScriptFile
     Private ReadOnly sw As IO.StreamWriter
 
