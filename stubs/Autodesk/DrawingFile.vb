@@ -33,6 +33,13 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             Dim v As String = Nothing
             Return If(Options.TryGetValue(name, v), v, defaultValue)
         End Function
+        ''' <summary>Adds the fields from the given one on, each x,y[,bulge], as vertices of the polyline.</summary>
+        Public Sub AddVertices(pl As Polyline, from As Integer)
+            For Each f In Fields.Skip(from)
+                Dim v = f.Split(","c).Select(Function(x) Double.Parse(x, CultureInfo.InvariantCulture)).ToArray()
+                pl.AddVertexAt(pl.NumberOfVertices, New Point2d(v(0), v(1)), If(v.Length > 2, v(2), 0), 0, 0)
+            Next
+        End Sub
         Public Function Points(from As Integer) As Point3dCollection
             Return New Point3dCollection(Enumerable.Range(from, Fields.Count - from).Select(Function(i) P(i)).ToArray())
         End Function
@@ -93,10 +100,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                 Case "PLINE2D" : Return New Polyline2d(Poly2dType.SimplePoly, a.Points(0), Double.Parse(a.Opt("elevation", "0"), CultureInfo.InvariantCulture), a.Opt("closed", "0") = "1", 0, 0, Nothing)
                 Case "PLINE"
                     Dim pl As New Polyline With {.Elevation = Double.Parse(a.Opt("elevation", "0"), CultureInfo.InvariantCulture), .Closed = a.Opt("closed", "0") = "1"}
-                    For Each f In a.Fields
-                        Dim v = f.Split(","c).Select(Function(x) Double.Parse(x, CultureInfo.InvariantCulture)).ToArray()
-                        pl.AddVertexAt(pl.NumberOfVertices, New Point2d(v(0), v(1)), If(v.Length > 2, v(2), 0), 0, 0)
-                    Next
+                    a.AddVertices(pl, 0)
                     Return pl
                 Case "INSERT"
                     Dim bt = CType(db.BlockTableId.GetObject(OpenMode.ForRead), BlockTable)

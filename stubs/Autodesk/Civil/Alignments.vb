@@ -64,10 +64,7 @@ Namespace Autodesk.Civil.DatabaseServices
         ''' <summary>ALIGNMENT "name" x,y[,bulge] x,y ... [start=station]</summary>
         Friend Shared Function FromFile(a As DrawingArgs, db As Database) As DBObject
             Dim al As New Alignment With {.Name = a.Fields(0), .StartingStation = Double.Parse(a.Opt("start", "0"), Globalization.CultureInfo.InvariantCulture)}
-            For Each f In a.Fields.Skip(1)
-                Dim v = f.Split(","c).Select(Function(x) Double.Parse(x, Globalization.CultureInfo.InvariantCulture)).ToArray()
-                al.Path.AddVertexAt(al.Path.NumberOfVertices, New Point2d(v(0), v(1)), If(v.Length > 2, v(2), 0), 0, 0)
-            Next
+            a.AddVertices(al.Path, 1)
             Return al
         End Function
     End Class
