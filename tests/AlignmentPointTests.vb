@@ -14,20 +14,21 @@ Public Class AlignmentPointTests
     Public Sub ConvertAxisThenPointsByAoeMakesValidRowsOnTheAlignment()
         Dim badRow = ""
         OnDialog(Of TalbeTia.frmPointsByAlignmentStaOffset)(Sub(f)
+                                                                f.ComboAlignment.SelectedIndex = 0
                                                                 SaveAs("pts.csv")
                                                                 f.cmdBrowse.PerformClick()
                                                                 f.DataGridView1.CurrentCell = f.DataGridView1.Rows(2).Cells(0)
                                                                 f.DataGridView1.Rows(2).Selected = True
                                                                 badRow = f.Text
-                                                                f.ComboAlignment.SelectedIndex = 0
                                                                 f.cmdOK.PerformClick()
                                                             End Sub)
         Dim csv = "Point,Station,Offset,Elevation,Description" & vbLf & "P1,10,5,101.5,top" & vbLf & "P2,30.5,-2,102" & vbLf & "P3,abc,0,1" & vbLf & "P4,500,0,1" & vbLf & "P5,7" & vbLf
-        Dim r = Start("PLINE 0,0 100,0" & vbLf, "SYVIREX_ConvertAxis" & vbLf & "106" & vbLf & "Axis 1" & vbLf & "C3DILPointsByAOE" & vbLf,
+        Dim r = Start("PLINE 0,0 100,0" & vbLf, "SYVIREX_ConvertAxis" & vbLf & "106" & vbLf & "Axis 1" & vbLf & "C3DILPointsByAOE" & vbLf & "SYVIREX_ConvertAxis" & vbLf & "106" & vbLf & "Axis 1" & vbLf,
                       New Dictionary(Of String, String) From {{"pts.csv", csv}})
         Assert.Equal({"ALIGNMENT ""Axis 1"" 0,0 100,0 layer=""0"""}, r.Objects("ALIGNMENT"))
         Assert.Equal({"COGOPOINT 1 ""P1"" 10,-5,101.5 ""top"" layer=""0""", "COGOPOINT 2 ""P2"" 30.5,2,102 """" layer=""0"""}, r.Objects("COGOPOINT"))
         Assert.Contains("2 points made, 3 rows left out.", r.Output)
+        Assert.Contains("Alignment Axis 1 not made: the name is already used.", r.Output)
         Assert.Equal("Row 3 not valid: Station ""abc"" is not a number", badRow)
     End Sub
 
@@ -56,10 +57,11 @@ Public Class AlignmentPointTests
                                                            f.comboPointGroups.Text = "G"
                                                            f.cmdOK.PerformClick()
                                                        End Sub)
-        Dim r = Start("LINE 0,0,0 100,100,0" & vbLf & "LINE 200,0,0 200,100,0" & vbLf & "ARC 0,300,0 50 0 3.14159265358979" & vbLf &
-                      "COGOPOINT 1 ""P1"" 10,12,0" & vbLf & "COGOPOINT 2 ""P2"" 190,50,0" & vbLf & "COGOPOINT 3 ""P3"" 0,360,0" & vbLf &
+        ' P2 is 1 in plan from the line at elevation 50 and 12 from the one at 0: the nearest is found in plan.
+        Dim r = Start("LINE 0,0,0 100,100,0" & vbLf & "LINE 200,0,50 200,100,50" & vbLf & "LINE 150,62,0 250,62,0" & vbLf & "ARC 0,300,0 50 0 3.14159265358979" & vbLf &
+                      "COGOPOINT 1 ""P1"" 10,12,0" & vbLf & "COGOPOINT 2 ""P2"" 199,50,0" & vbLf & "COGOPOINT 3 ""P3"" 0,360,0" & vbLf &
                       "COGOPOINT 4 ""P4"" 10,12,0" & vbLf & "POINTGROUP ""G"" 1 2 3" & vbLf, "C3DILRotatePointsByObjects" & vbLf & "ALL" & vbLf)
-        Assert.Equal({"1 ""P1"" 10,12,0 """" rotation=0.785398", "2 ""P2"" 190,50,0 """" rotation=1.570796", "3 ""P3"" 0,360,0 """" rotation=3.141593",
+        Assert.Equal({"1 ""P1"" 10,12,0 """" rotation=0.785398", "2 ""P2"" 199,50,0 """" rotation=1.570796", "3 ""P3"" 0,360,0 """" rotation=3.141593",
                       "4 ""P4"" 10,12,0 """""}, r.Objects("COGOPOINT").Select(Function(l) l.Substring(10, l.IndexOf(" layer") - 10)))
         Assert.Contains("3 points turned.", r.Output)
     End Sub

@@ -41,7 +41,9 @@ Public Class ImportTests
 
     <Fact>
     Public Sub ImportsTheRegFileChosenWithItsButtonAsPointsOnATypedLayer()
+        Dim reach As Boolean
         Dialogs(Sub(f)
+                    reach = Reachable(f.ComboRegLayer)
                     f.txtDisFile.Text = ""
                     AnswerFile("pts.reg")
                     f.Button1.PerformClick()
@@ -49,6 +51,7 @@ Public Class ImportTests
                     f.ComboRegLayer.Text = "SURVEY"
                 End Sub)
         Dim r = Start("LINE 0,0,0 1,1,0" & vbLf, Cmds(1) & "LIST" & vbLf, New Dictionary(Of String, String) From {{"pts.reg", Reg}})
+        Assert.True(reach)
         Assert.Equal({"POINT 10,20,5.5 layer=""SURVEY""", "POINT 30,40,6 layer=""SURVEY"""}, r.Objects("POINT"))
         Assert.Contains("LAYER ""SURVEY""", r.Output)
         Assert.Contains("1 line(s) skipped", Messages.Single())

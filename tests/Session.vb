@@ -49,4 +49,15 @@ Public Module Session
                                End Sub
         timer.Start()
     End Sub
+
+    ''' <summary>True when each control lies inside its containers and nothing covers its middle, so a mouse can reach it.</summary>
+    Public Function Reachable(ParamArray controls() As Control) As Boolean
+        For Each c In controls
+            Do While c.Parent IsNot Nothing
+                If Not c.Parent.ClientRectangle.Contains(c.Bounds) OrElse c.Parent.GetChildAtPoint(New Drawing.Point(c.Left + c.Width \ 2, c.Top + c.Height \ 2)) IsNot c Then Return False
+                c = c.Parent
+            Loop
+        Next
+        Return True
+    End Function
 End Module

@@ -34,7 +34,7 @@ Public Class SurfaceFileTests
     <Fact>
     Public Sub SurfFromdisRegBuildsTheSurfaceNamedAfterTheFirstFileChosen()
         OnDialog(Of frmSurfaceFromDISREG)(Sub(f)
-                                              f.chkReg.Checked = True
+                                              f.chkReg.Checked = True : f.chkDIS.Checked = True : f.chkBOU.Checked = True
                                               Choose(f.Button1, "pts.reg")
                                               Choose(f.Button2, "lines.dis")
                                               Choose(f.Button3, "edge.bou")
@@ -51,6 +51,27 @@ Public Class SurfaceFileTests
         Assert.Throws(Of Autodesk.Civil.PointNotOnEntityException)(Function() s.FindElevationAtXY(19, 17))
         Dim v = Autodesk.AutoCAD.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Editor.GetCurrentView()
         Assert.Equal({10.0, 10, 20, 20}, {v.CenterPoint.X, v.CenterPoint.Y, v.Width, v.Height})
+    End Sub
+
+    <Fact>
+    Public Sub EachBoxEnablesItsOwnButtonAndAnUntickedFileIsLeftOut()
+        Dim enabled As New List(Of Boolean())
+        OnDialog(Of frmSurfaceFromDISREG)(Sub(f)
+                                              f.chkBOU.Checked = True
+                                              enabled.Add({f.Button1.Enabled, f.Button2.Enabled, f.Button3.Enabled})
+                                              Choose(f.Button3, "edge.bou")
+                                              f.chkReg.Checked = True : f.chkDIS.Checked = True
+                                              Choose(f.Button1, "pts.reg")
+                                              Choose(f.Button2, "lines.dis")
+                                              f.chkBOU.Checked = False
+                                              enabled.Add({f.Button1.Enabled, f.Button2.Enabled, f.Button3.Enabled})
+                                              f.cmdOK.PerformClick()
+                                          End Sub)
+        Dim r = Start("", "SYVIREX_SurfFromdisReg" & vbLf, Files)
+        Assert.Equal({New Boolean() {False, False, True}, New Boolean() {True, True, False}}, enabled)
+        Assert.Contains("Surface edge: ", r.Output)
+        Assert.Single(r.Objects("PLINE3D"))
+        Assert.Equal(105.5, Surfaces(r).Single().FindElevationAtXY(19, 17), 9)
     End Sub
 
     <Fact>

@@ -47,12 +47,15 @@ Public Class VolumeTests
 
     <Fact>
     Public Sub TinVolumeGridAnnotWritesDesignExistingAndDifferenceAtEachNode()
+        Dim reach As Boolean
         OnDialog(Of GridTools.GridSettingsForm)(Sub(f)
+                                                    reach = Reachable(f.comboTinVol, f.chkDes, f.chkExist, f.chkDiff, f.txtLayer, f.cmdOK, f.Command2)
                                                     f.cmdPickGrid.PerformClick()
                                                     f.chkDes.Checked = True : f.chkExist.Checked = True : f.chkDiff.Checked = True
                                                     f.cmdOK.PerformClick()
                                                 End Sub)
         Dim r = Start(Drawing, "SYVIREX_TINVolumeGridAnnon" & vbLf & "2.5,2.5" & vbLf & "5" & vbLf & "5" & vbLf)
+        Assert.True(reach)
         Assert.Contains("4 grid nodes annotated.", r.Output)
         Assert.Contains("TEXT 7.5,-5,0 2.5 ""1.25"" layer=""0_SYVIREX_VS_IL_korunky""", r.Objects("TEXT"))
         Assert.Equal({"-0.25", "-0.25", "1.25", "1.25", "100.00", "100.00", "100.00", "100.00", "101.25", "101.25", "99.75", "99.75"}, Texts(r))
@@ -90,13 +93,16 @@ Public Class VolumeTests
 
     <Fact>
     Public Sub RoadElevationsWritesTheLevelsAtEachPickedPoint()
+        Dim reach As Boolean
         OnDialog(Of SurfaceDesignDialogs.DesignOptionsForm)(Sub(f)
+                                                                reach = Reachable(f.chkDes, f.chkExist, f.chkDiff)
                                                                 f.cmdPickBase.PerformClick()
                                                                 f.comboEG.Text = "EG"
                                                                 f.chkExist.Checked = True : f.chkDiff.Checked = True
                                                                 f.Close()
                                                             End Sub)
         Dim r = Start(Drawing, "SYVIREX_RoadElevations" & vbLf & "107" & vbLf & "2.5,5" & vbLf & "20,20" & vbLf & vbLf)
+        Assert.True(reach)
         Assert.Contains("The point is off a surface.", r.Output)
         Assert.Equal({"TEXT 2.5,5,0 2.5 ""99.75"" layer=""0""", "TEXT 2.5,1.25,0 2.5 ""100.00"" layer=""0""", "TEXT 2.5,-2.5,0 2.5 ""-0.25"" layer=""0"""}, r.Objects("TEXT"))
     End Sub

@@ -164,7 +164,7 @@ Partial Class GridSettingsForm
         Me.Frame4.Location = New System.Drawing.Point(180, 280)
         Me.Frame4.Name = "Frame4"
         Me.Frame4.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.Frame4.Size = New System.Drawing.Size(180, 152)
+        Me.Frame4.Size = New System.Drawing.Size(180, 240)
         Me.Frame4.TabIndex = 14
         Me.Frame4.TabStop = False
         Me.Frame4.Text = "Layers"
@@ -536,7 +536,7 @@ Partial Class GridSettingsForm
         Me.StatList.Location = New System.Drawing.Point(48, 468)
         Me.StatList.Name = "StatList"
         Me.StatList.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.StatList.Size = New System.Drawing.Size(187, 95)
+        Me.StatList.Size = New System.Drawing.Size(130, 95)
         Me.StatList.TabIndex = 3
         '
         'comboTinVol
@@ -544,7 +544,7 @@ Partial Class GridSettingsForm
         Me.comboTinVol.BackColor = System.Drawing.SystemColors.Window
         Me.comboTinVol.Cursor = System.Windows.Forms.Cursors.Default
         Me.comboTinVol.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.comboTinVol.Location = New System.Drawing.Point(35, 572)
+        Me.comboTinVol.Location = New System.Drawing.Point(48, 10)
         Me.comboTinVol.Name = "comboTinVol"
         Me.comboTinVol.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.comboTinVol.Size = New System.Drawing.Size(121, 21)

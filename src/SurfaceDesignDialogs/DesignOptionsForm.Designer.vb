@@ -61,30 +61,33 @@ Partial Class DesignOptionsForm
         Me.chkDes.CheckState = System.Windows.Forms.CheckState.Checked
         Me.chkDes.Cursor = System.Windows.Forms.Cursors.Default
         Me.chkDes.ForeColor = System.Drawing.SystemColors.Highlight
-        Me.chkDes.Location = New System.Drawing.Point(924, 60)
+        Me.chkDes.Location = New System.Drawing.Point(12, 153)
         Me.chkDes.Name = "chkDes"
         Me.chkDes.RightToLeft = System.Windows.Forms.RightToLeft.Yes
-        Me.chkDes.Size = New System.Drawing.Size(1, 136)
+        Me.chkDes.Size = New System.Drawing.Size(110, 17)
+        Me.chkDes.Text = "Design level"
         Me.chkDes.TabIndex = 33
         '
         'chkExist
         '
         Me.chkExist.Cursor = System.Windows.Forms.Cursors.Default
         Me.chkExist.ForeColor = System.Drawing.Color.Black
-        Me.chkExist.Location = New System.Drawing.Point(924, 36)
+        Me.chkExist.Location = New System.Drawing.Point(128, 153)
         Me.chkExist.Name = "chkExist"
         Me.chkExist.RightToLeft = System.Windows.Forms.RightToLeft.Yes
-        Me.chkExist.Size = New System.Drawing.Size(1, 136)
+        Me.chkExist.Size = New System.Drawing.Size(110, 17)
+        Me.chkExist.Text = "Existing level"
         Me.chkExist.TabIndex = 32
         '
         'chkDiff
         '
         Me.chkDiff.Cursor = System.Windows.Forms.Cursors.Default
         Me.chkDiff.ForeColor = System.Drawing.Color.Black
-        Me.chkDiff.Location = New System.Drawing.Point(924, 12)
+        Me.chkDiff.Location = New System.Drawing.Point(244, 153)
         Me.chkDiff.Name = "chkDiff"
         Me.chkDiff.RightToLeft = System.Windows.Forms.RightToLeft.Yes
-        Me.chkDiff.Size = New System.Drawing.Size(1, 136)
+        Me.chkDiff.Size = New System.Drawing.Size(110, 17)
+        Me.chkDiff.Text = "Difference"
         Me.chkDiff.TabIndex = 31
         '
         'Frame2

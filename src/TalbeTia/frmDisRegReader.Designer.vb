@@ -177,7 +177,7 @@ Partial Class frmDisRegReader
         'ComboRegLayer
         '
         Me.ComboRegLayer.FormattingEnabled = True
-        Me.ComboRegLayer.Location = New System.Drawing.Point(241, 85)
+        Me.ComboRegLayer.Location = New System.Drawing.Point(241, 31)
         Me.ComboRegLayer.Name = "ComboRegLayer"
         Me.ComboRegLayer.Size = New System.Drawing.Size(163, 21)
         Me.ComboRegLayer.TabIndex = 15

@@ -51,6 +51,7 @@ Public Class frmPointsByAlignmentStaOffset
         Me.Text = "CSV READ: " & txtCSV.Text & ". Rows: " & myFile.getdt.Rows.Count & "  Columns: " & myFile.getdt.Columns.Count
 
         is_csvFileLoaded = True
+        If myAlignment IsNot Nothing Then Me.cmdOK.Enabled = True
 
     End Sub
 
@@ -109,8 +110,8 @@ Public Class frmPointsByAlignmentStaOffset
 
         If isbBusy Then Exit Sub
 
-        ' OK needs both a loaded file and a chosen alignment, and this is the only place it is
-        ' enabled.
+        ' OK needs both a loaded file and a chosen alignment; loading a file enables it too when an
+        ' alignment is already chosen.
         If is_csvFileLoaded Then
             Me.cmdOK.Enabled = True
         Else

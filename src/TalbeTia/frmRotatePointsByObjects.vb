@@ -27,17 +27,18 @@ Public Class frmRotatePointsByObjects
     End Sub
 
     ''' <summary>
-    ''' Turns the point to the direction of the nearest object at the point of it closest to the
-    ''' point; False when there is no object.
+    ''' Turns the point to the direction of the object nearest in plan, at the point of it closest to
+    ''' the point; False when there is no object.
     ''' </summary>
     Friend Function setPropertyPoints(ByVal myTrans As Autodesk.AutoCAD.DatabaseServices.Transaction, ByRef myCogoPoint As Autodesk.Civil.DatabaseServices.CogoPoint, ByVal myEntities As ObjectId()) As Boolean
         Dim pt As New Point3d(myCogoPoint.Easting, myCogoPoint.Northing, 0)
         Dim nearest As Curve = Nothing
         Dim q As Point3d
+        Dim planDistance = Function(a As Point3d) New Point2d(a.X, a.Y).GetDistanceTo(New Point2d(pt.X, pt.Y))
         For Each id In myEntities
             Dim c As Curve = myTrans.GetObject(id, OpenMode.ForRead)
             Dim cq = c.GetClosestPointTo(pt, False)
-            If nearest Is Nothing OrElse cq.DistanceTo(pt) < q.DistanceTo(pt) Then nearest = c : q = cq
+            If nearest Is Nothing OrElse planDistance(cq) < planDistance(q) Then nearest = c : q = cq
         Next
         If nearest Is Nothing Then Return False
         myCogoPoint.MarkerRotation = Utility.AngleFromXAxis(q, q + nearest.GetFirstDerivative(q))

@@ -18,19 +18,14 @@ Public Class frmSurfaceFromDISREG
     End Sub
 
     ''' <summary>
-    ''' Each file checkbox drives all three browse buttons together, so clearing any one box
-    ''' disables every button even while another box stays checked.
+    ''' Each file checkbox enables its own browse button: BOU Button3, DIS Button2, REG Button1.
     ''' </summary>
     Private Sub chkBOU_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkBOU.CheckedChanged
 
         If Me.chkBOU.Checked = True Then
             Me.Button3.Enabled = True
-            Me.Button2.Enabled = True
-            Me.Button1.Enabled = True
         Else
             Me.Button3.Enabled = False
-            Me.Button2.Enabled = False
-            Me.Button1.Enabled = False
         End If
 
     End Sub
@@ -38,13 +33,9 @@ Public Class frmSurfaceFromDISREG
     Private Sub chkDIS_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkDIS.CheckedChanged
 
         If Me.chkDIS.Checked = True Then
-            Me.Button3.Enabled = True
             Me.Button2.Enabled = True
-            Me.Button1.Enabled = True
         Else
-            Me.Button3.Enabled = False
             Me.Button2.Enabled = False
-            Me.Button1.Enabled = False
         End If
 
     End Sub
@@ -52,12 +43,8 @@ Public Class frmSurfaceFromDISREG
     Private Sub chkReg_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkReg.CheckedChanged
 
         If Me.chkReg.Checked = True Then
-            Me.Button3.Enabled = True
-            Me.Button2.Enabled = True
             Me.Button1.Enabled = True
         Else
-            Me.Button3.Enabled = False
-            Me.Button2.Enabled = False
             Me.Button1.Enabled = False
         End If
     End Sub

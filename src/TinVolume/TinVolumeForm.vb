@@ -167,7 +167,7 @@ Friend Class TinVolumeForm
     Private Sub SavePoint(ByRef ePoint As SurfaceData.SamplePoint, ByRef eFlag As Short)
         ePoint.Flags = eFlag
         Dim pt As New DBPoint(New Point3d(ePoint.X, ePoint.Y, ePoint.Depth))
-        pt.Layer = txtPoLayer.Text
+        pt.Layer = EnsureLayer(txtPoLayer.Text)
         AddToModelSpace(pt)
     End Sub
 

@@ -101,9 +101,9 @@ Namespace TalbeTia.RDVC3DILTools
             Exit Sub
         End If
         Dim skipped(2) As Integer
-        Dim regs As List(Of SurveyPoint) = If(frm.txtRegFile.Text = "", New List(Of SurveyPoint), ReadReg(frm.txtRegFile.Text, skipped(0)))
-        Dim lines As List(Of SurveyLine) = If(frm.txtDisFile.Text = "", New List(Of SurveyLine), ReadDis(frm.txtDisFile.Text, skipped(1)))
-        Dim bounds As List(Of SurveyLine) = If(frm.txtBouFile.Text = "", New List(Of SurveyLine), ReadDis(frm.txtBouFile.Text, skipped(2)))
+        Dim regs As List(Of SurveyPoint) = If(Not frm.chkReg.Checked OrElse frm.txtRegFile.Text = "", New List(Of SurveyPoint), ReadReg(frm.txtRegFile.Text, skipped(0)))
+        Dim lines As List(Of SurveyLine) = If(Not frm.chkDIS.Checked OrElse frm.txtDisFile.Text = "", New List(Of SurveyLine), ReadDis(frm.txtDisFile.Text, skipped(1)))
+        Dim bounds As List(Of SurveyLine) = If(Not frm.chkBOU.Checked OrElse frm.txtBouFile.Text = "", New List(Of SurveyLine), ReadDis(frm.txtBouFile.Text, skipped(2)))
         Using tr As Transaction = ActiveDatabase.TransactionManager.StartTransaction()
             Dim surf As Autodesk.Civil.DatabaseServices.TinSurface = tr.GetObject(Autodesk.Civil.DatabaseServices.TinSurface.Create(ActiveDatabase, frm._tKey), OpenMode.ForWrite)
             surf.BuildOptions.UseMaximumTriangleLength = frm.chkMaxTriang.Checked AndAlso Val(frm.txtMaxTriang.Text) > 0
@@ -379,11 +379,17 @@ Namespace TalbeTia.RDVC3DILTools
             ActiveEditor.WriteMessage(vbLf & "No name given." & vbLf)
             Exit Sub
         End If
-        Using tr As Transaction = ActiveDatabase.TransactionManager.StartTransaction()
-            Dim opt As New Autodesk.Civil.DatabaseServices.PolylineOptions With {.PlineId = pl.ObjectId}
-            Autodesk.Civil.DatabaseServices.Alignment.Create(Autodesk.Civil.ApplicationServices.CivilApplication.ActiveDocument, opt, res.StringResult, ObjectId.Null, pl.LayerId, ObjectId.Null, ObjectId.Null)
-            tr.Commit()
-        End Using
+        Dim civ = Autodesk.Civil.ApplicationServices.CivilApplication.ActiveDocument
+        Try
+            Using tr As Transaction = ActiveDatabase.TransactionManager.StartTransaction()
+                Dim opt As New Autodesk.Civil.DatabaseServices.PolylineOptions With {.PlineId = pl.ObjectId}
+                Autodesk.Civil.DatabaseServices.Alignment.Create(civ, opt, res.StringResult, ObjectId.Null, pl.LayerId, civ.Styles.AlignmentStyles(0), civ.Styles.LabelSetStyles.AlignmentLabelSetStyles(0))
+                tr.Commit()
+            End Using
+        Catch ex As ArgumentException
+            ActiveEditor.WriteMessage(vbLf & "Alignment " & res.StringResult & " not made: the name is already used." & vbLf)
+            Exit Sub
+        End Try
         ActiveEditor.WriteMessage(vbLf & "Alignment " & res.StringResult & " made." & vbLf)
     End Sub
 
@@ -406,17 +412,18 @@ Namespace TalbeTia.RDVC3DILTools
             ActiveEditor.WriteMessage(vbLf & "No interval given." & vbLf)
             Exit Sub
         End If
-        If strCLFolder = "" Then
+        Dim folder As String = strCLFolder
+        If folder = "" Then
             Dim dwgFolder As String = AcAp.GetSystemVariable("DWGPREFIX")
             Dim fres As PromptResult = ActiveEditor.GetString(New PromptStringOptions(vbLf & "Folder for script files <" & dwgFolder & ">:") With {.AllowSpaces = True, .DefaultValue = dwgFolder, .UseDefaultValue = True})
             If fres.Status <> PromptStatus.OK Then
                 ActiveEditor.WriteMessage(vbLf & "No folder given." & vbLf)
                 Exit Sub
             End If
-            strCLFolder = fres.StringResult
+            folder = fres.StringResult
         End If
 
-        Dim fileName As String = IO.Path.Combine(strCLFolder, al.Name & "_CL.scr")
+        Dim fileName As String = IO.Path.Combine(folder, al.Name & "_CL.scr")
         Dim skipped As Integer = 0
         lCounter1 = 0
         clScriptWritter = New clWriteScriptFile(fileName)
@@ -431,6 +438,7 @@ Namespace TalbeTia.RDVC3DILTools
             End Try
         Next
         clScriptWritter.Close()
+        strCLFolder = folder
         ActiveEditor.WriteMessage(vbLf & lCounter1 & " elevations written to " & fileName & "; " & skipped & " stations off the surface." & vbLf)
     End Sub
 
@@ -493,8 +501,9 @@ Namespace TalbeTia.RDVC3DILTools
         End If
 
         Dim profName As String = al.Name & " Profile " & (al.GetProfileIds().Count + 1)
+        Dim styles = Autodesk.Civil.ApplicationServices.CivilApplication.ActiveDocument.Styles
         Using tr As Transaction = ActiveDatabase.TransactionManager.StartTransaction()
-            Dim prof As Profile = tr.GetObject(Profile.CreateByLayout(profName, al.ObjectId, al.LayerId, ObjectId.Null, ObjectId.Null), OpenMode.ForWrite)
+            Dim prof As Profile = tr.GetObject(Profile.CreateByLayout(profName, al.ObjectId, al.LayerId, styles.ProfileStyles(0), styles.LabelSetStyles.ProfileLabelSetStyles(0)), OpenMode.ForWrite)
             For Each pvi In pvis
                 prof.PVIs.AddPVI(pvi.Key, pvi.Value)
             Next

@@ -29,7 +29,11 @@ Namespace Autodesk.Civil.DatabaseServices
             End Get
         End Property
 
+        ''' <summary>Refuses, as the host does, a blank or used name and a style or label set id that is not one.</summary>
         Public Shared Function Create(civilDoc As CivilDocument, name As String, siteId As ObjectId, layerId As ObjectId, styleId As ObjectId, labelSetId As ObjectId) As ObjectId
+            If String.IsNullOrWhiteSpace(name) OrElse civilDoc.ModelObjects(Of Alignment)().Any(Function(x) x.Name = name) Then Throw New ArgumentException("Alignment name blank or used: " & name)
+            Styles.StyleBase.Check(Of Styles.AlignmentStyle)(styleId)
+            Styles.StyleBase.Check(Of Styles.AlignmentLabelSetStyle)(labelSetId)
             Dim a As New Alignment With {.Name = name}
             Dim id = AddToModel(civilDoc.Database, a)
             If Not layerId.IsNull Then a.LayerId = layerId

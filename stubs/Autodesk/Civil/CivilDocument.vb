@@ -58,6 +58,11 @@ Namespace Autodesk.Civil.ApplicationServices
                 Return New PointGroupCollection(Me)
             End Get
         End Property
+        Public ReadOnly Property Styles As DatabaseServices.Styles.StylesRoot
+            Get
+                Return New DatabaseServices.Styles.StylesRoot(Database)
+            End Get
+        End Property
     End Class
 End Namespace
 

@@ -46,6 +46,8 @@ Namespace Autodesk.Civil.DatabaseServices
         Public Shared Function CreateByLayout(profileName As String, alignmentId As ObjectId, layerId As ObjectId, styleId As ObjectId, labelSetId As ObjectId) As ObjectId
             Dim al = CType(alignmentId.GetObject(OpenMode.ForRead), Alignment)
             If String.IsNullOrWhiteSpace(profileName) OrElse al.GetProfileIds().Any(Function(i) CType(i.GetObject(OpenMode.ForRead), Profile).Name = profileName) Then Throw New ArgumentException("Profile name blank or used: " & profileName)
+            Styles.StyleBase.Check(Of Styles.ProfileStyle)(styleId)
+            Styles.StyleBase.Check(Of Styles.ProfileLabelSetStyle)(labelSetId)
             Dim p As New Profile With {.Name = profileName, .AlignmentId = alignmentId}
             Dim id = AddToModel(al.Database, p)
             If Not layerId.IsNull Then p.LayerId = layerId
