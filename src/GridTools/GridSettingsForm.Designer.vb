@@ -512,7 +512,7 @@ Partial Class GridSettingsForm
         Me.Command2.Location = New System.Drawing.Point(128, 568)
         Me.Command2.Name = "Command2"
         Me.Command2.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.Command2.Size = New System.Drawing.Size(57, 21)
+        Me.Command2.Size = New System.Drawing.Size(57, 24)
         Me.Command2.TabIndex = 7
         Me.Command2.Text = "Cancel"
         '
@@ -524,7 +524,7 @@ Partial Class GridSettingsForm
         Me.cmdOK.Location = New System.Drawing.Point(24, 568)
         Me.cmdOK.Name = "cmdOK"
         Me.cmdOK.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.cmdOK.Size = New System.Drawing.Size(57, 21)
+        Me.cmdOK.Size = New System.Drawing.Size(57, 24)
         Me.cmdOK.TabIndex = 6
         Me.cmdOK.Text = "OK"
         '
