@@ -5,7 +5,6 @@ Imports Autodesk.AutoCAD.DatabaseServices
 Namespace Autodesk.Civil.DatabaseServices.Styles
     Public MustInherit Class StyleBase
         Inherits DBObject
-        Public Property Name As String
         ''' <summary>Refuses, as the host does, an id that is null or not a style of kind T.</summary>
         Friend Shared Sub Check(Of T As StyleBase)(id As ObjectId)
             If id.IsNull OrElse Not TypeOf id.GetObject(OpenMode.ForRead) Is T Then Throw New ArgumentException("Not a valid " & GetType(T).Name & " id")
@@ -31,7 +30,6 @@ Namespace Autodesk.Civil.DatabaseServices.Styles
             _ids = db.AllObjects.Where(Function(o) o.GetType() Is kind).Select(Function(o) o.ObjectId).ToList()
             If _ids.Count > 0 Then Return
             Dim style = CType(Activator.CreateInstance(kind), StyleBase)
-            style.Name = "Standard"
             style.Register(db)
             _ids.Add(style.ObjectId)
         End Sub
@@ -40,55 +38,26 @@ Namespace Autodesk.Civil.DatabaseServices.Styles
                 Return _ids(index)
             End Get
         End Property
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _ids.Count
-            End Get
-        End Property
-    End Class
-    Public Class AlignmentStyleCollection
-        Inherits StyleCollectionBase
-        Friend Sub New(db As Database)
-            MyBase.New(db, GetType(AlignmentStyle))
-        End Sub
-    End Class
-    Public Class ProfileStyleCollection
-        Inherits StyleCollectionBase
-        Friend Sub New(db As Database)
-            MyBase.New(db, GetType(ProfileStyle))
-        End Sub
-    End Class
-    Public Class AlignmentLabelSetStyleCollection
-        Inherits StyleCollectionBase
-        Friend Sub New(db As Database)
-            MyBase.New(db, GetType(AlignmentLabelSetStyle))
-        End Sub
-    End Class
-    Public Class ProfileLabelSetStyleCollection
-        Inherits StyleCollectionBase
-        Friend Sub New(db As Database)
-            MyBase.New(db, GetType(ProfileLabelSetStyle))
-        End Sub
     End Class
 
     Public Class StylesRoot
-        Friend ReadOnly Database As Database
+        Private ReadOnly _db As Database
         Friend Sub New(db As Database)
-            Database = db
+            _db = db
         End Sub
-        Public ReadOnly Property AlignmentStyles As AlignmentStyleCollection
+        Public ReadOnly Property AlignmentStyles As StyleCollectionBase
             Get
-                Return New AlignmentStyleCollection(Database)
+                Return New StyleCollectionBase(_db, GetType(AlignmentStyle))
             End Get
         End Property
-        Public ReadOnly Property ProfileStyles As ProfileStyleCollection
+        Public ReadOnly Property ProfileStyles As StyleCollectionBase
             Get
-                Return New ProfileStyleCollection(Database)
+                Return New StyleCollectionBase(_db, GetType(ProfileStyle))
             End Get
         End Property
         Public ReadOnly Property LabelSetStyles As LabelSetStylesRoot
             Get
-                Return New LabelSetStylesRoot(Database)
+                Return New LabelSetStylesRoot(_db)
             End Get
         End Property
     End Class
@@ -98,14 +67,14 @@ Namespace Autodesk.Civil.DatabaseServices.Styles
         Friend Sub New(db As Database)
             _db = db
         End Sub
-        Public ReadOnly Property AlignmentLabelSetStyles As AlignmentLabelSetStyleCollection
+        Public ReadOnly Property AlignmentLabelSetStyles As StyleCollectionBase
             Get
-                Return New AlignmentLabelSetStyleCollection(_db)
+                Return New StyleCollectionBase(_db, GetType(AlignmentLabelSetStyle))
             End Get
         End Property
-        Public ReadOnly Property ProfileLabelSetStyles As ProfileLabelSetStyleCollection
+        Public ReadOnly Property ProfileLabelSetStyles As StyleCollectionBase
             Get
-                Return New ProfileLabelSetStyleCollection(_db)
+                Return New StyleCollectionBase(_db, GetType(ProfileLabelSetStyle))
             End Get
         End Property
     End Class
