@@ -17,7 +17,7 @@ Public Class AlignmentPointTests
                                                                 f.ComboAlignment.SelectedIndex = 0
                                                                 SaveAs("pts.csv")
                                                                 f.cmdBrowse.PerformClick()
-                                                                f.DataGridView1.CurrentCell = f.DataGridView1.Rows(2).Cells(0)
+                                                                f.DataGridView1.ClearSelection()
                                                                 f.DataGridView1.Rows(2).Selected = True
                                                                 badRow = f.Text
                                                                 f.cmdOK.PerformClick()

@@ -84,7 +84,7 @@ Public Class frmPointsByAlignmentStaOffset
         ' With no file loaded the grid has no rows, so this exit also keeps myFile from being read
         ' while unset.
         If DataGridView1.SelectedRows.Count <> 1 Then Exit Sub
-        Dim myIndex As Integer = DataGridView1.CurrentRow.Index
+        Dim myIndex As Integer = DataGridView1.SelectedRows(0).Index
 
         Me.Text = myFile.isValidInfo(myIndex)
 
