@@ -49,7 +49,7 @@ Public Class VolumeTests
     Public Sub TinVolumeGridAnnotWritesDesignExistingAndDifferenceAtEachNode()
         Dim reach As Boolean
         OnDialog(Of GridTools.GridSettingsForm)(Sub(f)
-                                                    reach = Reachable(f.comboTinVol, f.chkDes, f.chkExist, f.chkDiff, f.txtLayer, f.cmdOK, f.Command2)
+                                                    reach = Reachable(f.comboTinVol, f.cmdPickBase, f.chkDes, f.chkExist, f.chkDiff, f.txtLayer, f.cmdOK, f.Command2)
                                                     f.cmdPickGrid.PerformClick()
                                                     f.chkDes.Checked = True : f.chkExist.Checked = True : f.chkDiff.Checked = True
                                                     f.cmdOK.PerformClick()

@@ -12,6 +12,7 @@ Partial Class GridBlockForm
         Dim disposeManaged As Boolean
         disposeManaged = disposing
         'Do Not Delete
+        If disposeManaged AndAlso components IsNot Nothing Then components.Dispose()
         MyBase.Dispose(disposeManaged)
     End Sub
     'Required by the Windows Form Designer

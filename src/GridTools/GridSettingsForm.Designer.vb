@@ -370,7 +370,7 @@ Partial Class GridSettingsForm
         Me.cmdPickBase.BackColor = System.Drawing.SystemColors.Control
         Me.cmdPickBase.Cursor = System.Windows.Forms.Cursors.Default
         Me.cmdPickBase.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.cmdPickBase.Location = New System.Drawing.Point(152, 12)
+        Me.cmdPickBase.Location = New System.Drawing.Point(152, 34)
         Me.cmdPickBase.Name = "cmdPickBase"
         Me.cmdPickBase.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.cmdPickBase.Size = New System.Drawing.Size(17, 21)
@@ -641,7 +641,7 @@ Partial Class GridSettingsForm
         'PictureBox1
         '
         Me.PictureBox1.Image = CType(resources.GetObject("PictureBox1.Image"), System.Drawing.Image)
-        Me.PictureBox1.Location = New System.Drawing.Point(180, 444)
+        Me.PictureBox1.Location = New System.Drawing.Point(8, 316)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(168, 144)
         Me.PictureBox1.TabIndex = 55
@@ -666,6 +666,7 @@ Partial Class GridSettingsForm
         Me.Controls.Add(Me._Label1_0)
         Me.Controls.Add(Me.cmdOK)
         Me.Controls.Add(Me.Command2)
+        Me.Controls.Add(Me.PictureBox1)
         Me.Controls.Add(Me.Frame1)
         Me.Cursor = System.Windows.Forms.Cursors.Default
         Me.ForeColor = System.Drawing.SystemColors.Desktop

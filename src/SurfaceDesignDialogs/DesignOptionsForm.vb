@@ -22,12 +22,12 @@ Friend Class DesignOptionsForm
 	End Structure
 
 	''' <summary>
-	''' The button stays disabled while the prompt runs and is re-enabled on every way out; On Error
-	''' Resume Next lets that re-enable run even after a failed call.
+	''' The button stays disabled while the prompt runs and is re-enabled on every way out; a failed
+	''' call ends the prompt with its message on the command line.
 	''' </summary>
 	Private Sub cmdPickAngle_Click(ByVal n As System.Object, ByVal o As System.EventArgs) Handles cmdPickAngle.Click
 
-		On Error Resume Next
+		On Error GoTo errorHandler
 
 		cmdPickAngle.Enabled = False
 
@@ -48,8 +48,9 @@ Friend Class DesignOptionsForm
 
         prOptions = New Autodesk.AutoCAD.EditorInput.PromptNestedEntityOptions(prompt)
 
-        'define the string as having keywords in it.
-        prOptions.SetMessageAndKeywords(prompt, String.Join(" ", kwds))
+        'define the string as having keywords in it; a keyword holds no space, so "-" stands for it.
+        Dim names As String = Replace(String.Join("/", kwds), " ", "-")
+        prOptions.SetMessageAndKeywords(Replace(prompt, ":", " [" & names & "]:"), Replace(names, "/", " "))
 
         ' A keyword reply prompts again; only an OK status leaves the loop, and cancel or any
         ' other status returns at once.
@@ -62,7 +63,7 @@ Friend Class DesignOptionsForm
                 prStringResultsKey = New Autodesk.AutoCAD.EditorInput.PromptStringOptions(vbCrLf & "Enter selection: ")
                 prStringResultsKey.AllowSpaces = False
 
-                Select Case (LCase(prSelectionResults.StringResult))
+                Select Case (LCase(prSelectionResults.StringResult).Replace("-", " "))
                     Case "first corner window"
 
                         prStringResultsKey = New Autodesk.AutoCAD.EditorInput.PromptStringOptions(vbCrLf & "Enter selection: ")
@@ -97,6 +98,11 @@ Friend Class DesignOptionsForm
 
         Loop
 
+        GoTo loopExit
+errorHandler:
+        ThisDrawing.Editor.WriteMessage(vbLf & Err.Description & vbLf)
+        Resume loopExit
+loopExit:
         cmdPickAngle.Enabled = True
 
 	End Sub

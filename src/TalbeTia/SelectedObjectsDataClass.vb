@@ -131,7 +131,7 @@ Public Class SortByLSOffs
         End Select
 
         lv1 = s1(sID)
-        lv2 = s1(sID)
+        lv2 = s2(Math.Min(sID, s2.Length - 1))
 
         scount1 = s1.Length
         scount2 = s2.Length
