@@ -25,7 +25,7 @@ Friend Class DesignOptionsForm
 	''' The button stays disabled while the prompt runs and is re-enabled on every way out; a failed
 	''' call ends the prompt with its message on the command line.
 	''' </summary>
-	Private Sub cmdPickAngle_Click(ByVal n As System.Object, ByVal o As System.EventArgs) Handles cmdPickAngle.Click
+	Private Sub cmdPickAngle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPickAngle.Click
 
 		On Error GoTo errorHandler
 
@@ -156,11 +156,7 @@ loopExit:
 	''' <summary>
 	''' The visible "..." of the design frame: picks the design surface in the drawing.
 	''' </summary>
-	Private Sub Command1_Click(ByVal n As System.Object, ByVal o As System.EventArgs) Handles cmdPickBase.Click
-
-        Dim objDocBase As Autodesk.AutoCAD.ApplicationServices.Document
-
-		objDocBase = ThisDrawing.Application.ActiveDocument
+	Private Sub cmdPickBase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPickBase.Click
 
 		Dim s = TalbeTia.RDVC3DILTools.PickObject(Of Autodesk.Civil.DatabaseServices.Surface)("Select the design surface:")
 		If s IsNot Nothing Then comboDesign.Text = s.Name
@@ -176,7 +172,7 @@ loopExit:
 		comboEG.Items.AddRange(names)
 	End Sub
 
-	Private Sub Command3_Click(ByVal n As System.Object, ByVal o As System.EventArgs)
+	Private Sub Command3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
 		' Any error goes to the handler, which resumes at loopExit so the button is always
 		' re-enabled.

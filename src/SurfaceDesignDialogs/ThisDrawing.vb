@@ -4,7 +4,7 @@ Imports AcadApp = Autodesk.AutoCAD.ApplicationServices.Application
 
 Namespace SurfaceDesignDialogs
 ''' <summary>
-''' ThisDrawing is the active drawing: its editor, its note texts and its application.
+''' ThisDrawing is the active drawing: its editor and its note texts.
 ''' </summary>
 Friend Module ThisDrawingModule
     Public ReadOnly Property ThisDrawing As ActiveDrawing
@@ -37,18 +37,6 @@ Friend Class ActiveDrawing
         Set(ByVal value As String)
             _document.UserData("Textstring" & index) = value
         End Set
-    End Property
-
-    Public ReadOnly Property Application As ActiveDrawing
-        Get
-            Return Me
-        End Get
-    End Property
-
-    Public ReadOnly Property ActiveDocument As Document
-        Get
-            Return AcadApp.DocumentManager.MdiActiveDocument
-        End Get
     End Property
 End Class
 End Namespace

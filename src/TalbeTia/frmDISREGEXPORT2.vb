@@ -28,7 +28,7 @@ Public Class frmDISREGEXPORT2
         mylist = ResItems
     End Sub
 
-    Private Sub frmDISREGEXPORT_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDISREGEXPORT2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ListView1.View = View.Details
         ListView1.FullRowSelect = True
         For Each c In {"Use", "Kind", "Layer", "File", "Count", "Min Elev", "Max Elev"}

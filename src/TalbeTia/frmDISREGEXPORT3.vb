@@ -17,7 +17,7 @@ Public Class frmDISREGEXPORT3
     Private mylist As SortedList(Of String, SelectedObjectItem)
 
 
-    Private Sub frmDISREGEXPORT4_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDISREGEXPORT3_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Starts at the first and finest entry in the list. The box still accepts typed text,
         ' since it is not restricted to its list.
         ComboPrec.Text = "0.00000"

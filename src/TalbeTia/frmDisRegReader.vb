@@ -13,7 +13,7 @@ Public Class frmDisRegReader
     Private cTypeRegPreserves As String
     Private iSkipped As Integer
 
-    Private Sub cmdOK_Click(ByVal n As Object, ByVal o As System.EventArgs) Handles cmdOK.Click
+    Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
 
         Dim tempString As String = String.Empty
 
@@ -47,7 +47,7 @@ Public Class frmDisRegReader
         MsgBox(tempString, MsgBoxStyle.Information, "SYVIREX Civil3D IL Tools 2013")
     End Sub
 
-    Private Sub frmDisRegReader_Load(ByVal n As Object, ByVal o As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDisRegReader_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim cRec As String
         Dim cFile As String
@@ -88,7 +88,7 @@ Public Class frmDisRegReader
 
     End Sub
 
-    Private Sub optRegAsPoint_Click(ByVal n As Object, ByVal o As System.EventArgs) Handles optRegAsPoint.Click
+    Private Sub optRegAsPoint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles optRegAsPoint.Click
         'prosector reg is to import as 3d Point with layer
 
         Me.optRegAsPoint.Checked = True
@@ -99,24 +99,24 @@ Public Class frmDisRegReader
         Me.cTypeRegPreserves = PtRegPreserve3DPoint
     End Sub
 
-    Private Sub optRegAsC3DPoint_Click(ByVal n As Object, ByVal o As System.EventArgs) Handles optRegAsC3DPoint.Click
+    Private Sub optRegAsC3DPoint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles optRegAsC3DPoint.Click
         Me.optRegAsPoint.Checked = False
         Me.optRegAsC3DPoint.Checked = True
 
         Me.cTypeRegPreserves = PtRegPreservePoint
     End Sub
 
-    Private Sub optDis_Click(ByVal n As Object, ByVal o As System.EventArgs) Handles optDisAs2DPoly.Click, optDisAs3DPoly.Click, optDisAsPoint.Click, optDisAsC3DPoint.Click
+    Private Sub optDis_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles optDisAs2DPoly.Click, optDisAs3DPoly.Click, optDisAsPoint.Click, optDisAsC3DPoint.Click
         For Each opt As RadioButton In Me.Picture2.Controls
-            opt.Checked = opt Is n
+            opt.Checked = opt Is sender
         Next
     End Sub
 
-    Private Sub cmdCancel_Click(ByVal n As Object, ByVal o As System.EventArgs) Handles cmdCancel.Click
+    Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         Me.Hide()
     End Sub
 
-    Private Sub Button2_Click(ByVal n As Object, ByVal o As System.EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
 
         'open the file as diskfile
 
@@ -143,7 +143,7 @@ Public Class frmDisRegReader
     End Sub
 
 
-    Private Sub Button1_Click(ByVal n As Object, ByVal o As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         RDVsys.cAppPath = VB.Left(g_loggedOnPath, Len(g_loggedOnPath) - 7)
 

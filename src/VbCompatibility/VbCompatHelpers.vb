@@ -44,9 +44,9 @@ Friend Module VbCompatHelpers
     ''' The default filter uses the Windows Forms "description|pattern" pair format, offering every
     ''' file when the caller passes no filter.
     ''' </summary>
-    Public Function ShowFileOpenDialog(Optional ByVal n As String = "Select any file (*.*)|*.*") As String
+    Public Function ShowFileOpenDialog(Optional ByVal filter As String = "Select any file (*.*)|*.*") As String
         Dim frm As New TalbeTia.frmGetFile
-        frm.FilesOfType = n
+        frm.FilesOfType = filter
         frm.DialogTitle = "Open"
         frm.FileDialogModeNum = 1
         AcadApp.ShowModalDialog(frm)
