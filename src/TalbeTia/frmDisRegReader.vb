@@ -15,10 +15,7 @@ Public Class frmDisRegReader
 
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
 
-        Dim tempString As String = String.Empty
-
-        If V7_Check_For_AutoCAD2008() = True Then
-        End If
+        Dim report As String = String.Empty
 
         Dim Itype As Integer
 
@@ -31,12 +28,12 @@ Public Class frmDisRegReader
         ' name ending in dis goes to the .DIS import, and anything else goes to the .REG import.
         If VB.Right(Me.txtDisFile.Text, 3) = "dis" Then
             Call DistoObjects(Me.txtDisFile.Text, Itype, Me.ComboDisLayer.Text)
-            tempString = tempString & "Red-Line .DIS file successfully imported" & vbCrLf
+            report = report & "Red-Line .DIS file successfully imported" & vbCrLf
         Else
             Call RegtoObjects(Me.txtRegFile.Text, Itype, Me.ComboRegLayer.Text)
-            tempString = tempString & "Prospector .REG file successfully imported" & vbCrLf
+            report = report & "Prospector .REG file successfully imported" & vbCrLf
         End If
-        tempString = tempString & iSkipped & " line(s) skipped" & vbCrLf
+        report = report & iSkipped & " line(s) skipped" & vbCrLf
 
         modGeneral.SaveSetting("TalbeTia", "RegRed", "TypeRegPreserve", Me.cTypeRegPreserves)
         modGeneral.SaveSetting("TalbeTia", "RegRed", "Reg File", Me.txtRegFile.Text)
@@ -44,7 +41,7 @@ Public Class frmDisRegReader
 
         Me.Hide()
 
-        MsgBox(tempString, MsgBoxStyle.Information, "SYVIREX Civil3D IL Tools 2013")
+        MsgBox(report, MsgBoxStyle.Information, "SYVIREX Civil3D IL Tools 2013")
     End Sub
 
     Private Sub frmDisRegReader_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -62,12 +59,12 @@ Public Class frmDisRegReader
         End Using
         Call optDis_Click(Me.optDisAs2DPoly, New System.EventArgs())
 
-        cRec = modGeneral.GetSetting("TalbeTia", "RegRed", "TypeRegPreserve", "Point")
+        cRec = modGeneral.GetSetting("TalbeTia", "RegRed", "TypeRegPreserve", PtRegPreserve3DPoint)
         ' Cleared here so that one of the two handlers below sets it. Any saved value other than
         ' "Point" selects the Civil 3D option.
         Me.cTypeRegPreserves = PtRegPreserveUnkown
 
-        If cRec = "Point" Then
+        If cRec = PtRegPreserve3DPoint Then
             Call optRegAsPoint_Click(Me, New System.EventArgs())
         Else
             Call optRegAsC3DPoint_Click(Me, New System.EventArgs())
@@ -122,21 +119,15 @@ Public Class frmDisRegReader
 
         'get file name
         On Error Resume Next
-        Dim vFile As Object = Nothing
-
-        Dim strFileName As String = String.Empty
-        Dim InitDir As String = String.Empty
 
         RDVsys.cAppPath = VB.Left(g_loggedOnPath, Len(g_loggedOnPath) - 7)
 
         If V7_Check_For_AutoCAD2008() = True Then
-            vFile = VbCompatibility.VbCompatHelpers.ShowFileOpenDialog("DIS files (*.dis)|*.dis")
-            If vFile = "" Then vFile = Nothing
-            If vFile Is Nothing = True Then
+            Dim cFile As String = VbCompatibility.VbCompatHelpers.ShowFileOpenDialog("DIS files (*.dis)|*.dis")
+            If cFile = "" Then
                 Exit Sub
             End If
-            strFileName = vFile
-            Me.txtDisFile.Text = strFileName
+            Me.txtDisFile.Text = cFile
             Call RemoveREGOBJILT()
         End If
 
@@ -147,7 +138,6 @@ Public Class frmDisRegReader
 
         RDVsys.cAppPath = VB.Left(g_loggedOnPath, Len(g_loggedOnPath) - 7)
 
-        Dim InitDir As String = String.Empty
         Dim cFile As String = VbCompatibility.VbCompatHelpers.ShowFileOpenDialog("REG files (*.reg)|*.reg")
         If cFile <> "" Then Me.txtRegFile.Text = cFile
     End Sub
