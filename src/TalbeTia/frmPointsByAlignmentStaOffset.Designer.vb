@@ -6,7 +6,6 @@ Imports Autodesk.AutoCAD.Geometry
 Imports Autodesk.Civil
 Imports Autodesk.Civil.ApplicationServices
 Imports Autodesk.Civil.DatabaseServices
-Imports errMsg = TalbeTia.Utils.ErrorHandling
 Imports AcadApp = Autodesk.AutoCAD.ApplicationServices.Application
 
 Namespace TalbeTia

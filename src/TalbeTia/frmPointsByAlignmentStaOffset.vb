@@ -6,7 +6,6 @@ Imports Autodesk.AutoCAD.Geometry
 Imports Autodesk.Civil
 Imports Autodesk.Civil.ApplicationServices
 Imports Autodesk.Civil.DatabaseServices
-Imports errMsg = TalbeTia.Utils.ErrorHandling
 Imports AcadApp = Autodesk.AutoCAD.ApplicationServices.Application
 
 Namespace TalbeTia
@@ -104,11 +103,11 @@ Public Class frmPointsByAlignmentStaOffset
         ' is attempted.
         If myAlignmentName = "" Then Exit Sub
 
-        ' The alignment is looked up before the isbBusy check, so myAlignment follows the
+        ' The alignment is looked up before the isBusy check, so myAlignment follows the
         ' selection even while busy.
         myAlignment = LoadAlignment(myAlignmentName)
 
-        If isbBusy Then Exit Sub
+        If isBusy Then Exit Sub
 
         ' OK needs both a loaded file and a chosen alignment; loading a file enables it too when an
         ' alignment is already chosen.

@@ -35,7 +35,7 @@ Public Module modGeneral
     ''' <summary>
     ''' Set while a dialog fills its lists, so that its change handlers do nothing.
     ''' </summary>
-    Public isbBusy As Boolean
+    Public isBusy As Boolean
 
     Public Function GetSetting(ByVal AppName As String, ByVal Section As String, ByVal Key As String, Optional ByVal DefaultValue As String = "") As String
         Return Interaction.GetSetting(AppName, Section, Key, DefaultValue)
