@@ -7,7 +7,7 @@ Namespace TalbeTia
 ''' </summary>
 Public Class frmSurfaceFromDISREG
 
-    Friend _tKey As String
+    Friend _SurfaceName As String
     Public Sub New()
 
         ' This call is required by the designer.
@@ -68,7 +68,7 @@ Public Class frmSurfaceFromDISREG
         Dim f As String = VbCompatibility.ShowFileOpenDialog(filter)
         If f = "" Then Exit Sub
         box.Text = f
-        If _tKey = "" Then _tKey = IO.Path.GetFileNameWithoutExtension(f)
+        If _SurfaceName = "" Then _SurfaceName = IO.Path.GetFileNameWithoutExtension(f)
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click

@@ -26,8 +26,8 @@ Namespace TalbeTia.RDVC3DILTools
 #Region "Procedures"
 
     Private strCLFolder As String
-    Private clScriptWritter As clWriteScriptFile
-    Private lCounter1 As Long
+    Private clScriptWriter As clWriteScriptFile
+    Private lTextCount As Long
 
     ''' <summary>
     ''' AutoCAD creates one instance of this class per document for instance command methods. The
@@ -47,7 +47,7 @@ Namespace TalbeTia.RDVC3DILTools
     Public Sub Terminate() Implements IExtensionApplication.Terminate
 
     End Sub
-#Region "Whrite text"
+#Region "Write text"
 
     <CommandMethod("SYVIREX_MScale")>
     Public Sub MetricScale()
@@ -96,7 +96,7 @@ Namespace TalbeTia.RDVC3DILTools
     <CommandMethod("SYVIREX_SurfFromdisReg")>
     Public Sub SurfFromdisReg()
         Dim frm As New frmSurfaceFromDISREG
-        If AcAp.ShowModalDialog(frm) <> DialogResult.OK OrElse frm._tKey = "" Then
+        If AcAp.ShowModalDialog(frm) <> DialogResult.OK OrElse frm._SurfaceName = "" Then
             ActiveEditor.WriteMessage(vbLf & "No surface built." & vbLf)
             Exit Sub
         End If
@@ -105,7 +105,7 @@ Namespace TalbeTia.RDVC3DILTools
         Dim lines As List(Of SurveyLine) = If(Not frm.chkDIS.Checked OrElse frm.txtDisFile.Text = "", New List(Of SurveyLine), ReadDis(frm.txtDisFile.Text, skipped(1)))
         Dim bounds As List(Of SurveyLine) = If(Not frm.chkBOU.Checked OrElse frm.txtBouFile.Text = "", New List(Of SurveyLine), ReadDis(frm.txtBouFile.Text, skipped(2)))
         Using tr As Transaction = ActiveDatabase.TransactionManager.StartTransaction()
-            Dim surf As Autodesk.Civil.DatabaseServices.TinSurface = tr.GetObject(Autodesk.Civil.DatabaseServices.TinSurface.Create(ActiveDatabase, frm._tKey), OpenMode.ForWrite)
+            Dim surf As Autodesk.Civil.DatabaseServices.TinSurface = tr.GetObject(Autodesk.Civil.DatabaseServices.TinSurface.Create(ActiveDatabase, frm._SurfaceName), OpenMode.ForWrite)
             surf.BuildOptions.UseMaximumTriangleLength = frm.chkMaxTriang.Checked AndAlso Val(frm.txtMaxTriang.Text) > 0
             surf.BuildOptions.MaximumTriangleLength = Val(frm.txtMaxTriang.Text)
             If regs.Count > 0 Then surf.AddVertices(New Point3dCollection(regs.Select(Function(p) p.Location).ToArray()))
@@ -251,7 +251,7 @@ Namespace TalbeTia.RDVC3DILTools
     ''' PRBA is a short alias for the longer command name and runs the same code.
     ''' </summary>
     <CommandMethod("C3DILReportPointsByAlingment"), CommandMethod("PRBA")>
-    Public Sub C3DILPoRrep_LS_Offs()
+    Public Sub ReportPointsByAlignment()
         Dim al = PickObject(Of Autodesk.Civil.DatabaseServices.Alignment)("Select alignment:")
         If al Is Nothing Then Exit Sub
         Dim ids = SelectObjects("Select Civil 3D points:", "AECC_COGO_POINT")
@@ -425,21 +425,21 @@ Namespace TalbeTia.RDVC3DILTools
 
         Dim fileName As String = IO.Path.Combine(folder, al.Name & "_CL.scr")
         Dim skipped As Integer = 0
-        lCounter1 = 0
-        clScriptWritter = New clWriteScriptFile(fileName)
+        lTextCount = 0
+        clScriptWriter = New clWriteScriptFile(fileName)
         For k As Integer = 0 To CInt(Math.Ceiling((al.EndingStation - al.StartingStation) / res.Value - 0.000001))
             Dim x, y As Double
             al.PointLocation(Math.Min(al.StartingStation + k * res.Value, al.EndingStation), 0, x, y)
             Try
-                clScriptWritter.WriteText(New Point2d(x, y), 2.5, F2(surf.FindElevationAtXY(x, y)))
-                lCounter1 += 1
+                clScriptWriter.WriteText(New Point2d(x, y), 2.5, F2(surf.FindElevationAtXY(x, y)))
+                lTextCount += 1
             Catch ex As Autodesk.Civil.PointNotOnEntityException
                 skipped += 1
             End Try
         Next
-        clScriptWritter.Close()
+        clScriptWriter.Close()
         strCLFolder = folder
-        ActiveEditor.WriteMessage(vbLf & lCounter1 & " elevations written to " & fileName & "; " & skipped & " stations off the surface." & vbLf)
+        ActiveEditor.WriteMessage(vbLf & lTextCount & " elevations written to " & fileName & "; " & skipped & " stations off the surface." & vbLf)
     End Sub
 
     <CommandMethod("SYVIREX_FastProfiles")>
@@ -624,8 +624,8 @@ Namespace TalbeTia.RDVC3DILTools
 
     <CommandMethod("SYVIREX_SubAssemblieMarkerShow_on")>
     Public Sub SubAssemblieMarkerShow_On()
-        Dim cls1_SubAssemblieVisibility As New cls1_SubAssemblieVisibility
-        cls1_SubAssemblieVisibility.SetVisibility = True
+        Dim markers As New cls1_SubAssemblieVisibility
+        markers.SetVisibility = True
     End Sub
 
     <CommandMethod("SYVIREX_SubAssemblieMarkerShow_off")>
@@ -633,8 +633,8 @@ Namespace TalbeTia.RDVC3DILTools
 
         ' A new instance is created on every run, so nothing set here carries over to the next
         ' run.
-        Dim cls1_SubAssemblieVisibility As New cls1_SubAssemblieVisibility
-        cls1_SubAssemblieVisibility.SetVisibility = False
+        Dim markers As New cls1_SubAssemblieVisibility
+        markers.SetVisibility = False
     End Sub
 
     <CommandMethod("SYVIREX_SubAssemblieLinks_bylayer")>
@@ -662,8 +662,8 @@ Namespace TalbeTia.RDVC3DILTools
 
     <CommandMethod("SYVIREX_ViewGridAnnot")>
     Public Sub ViewportCoordinatesGrid()
-        Dim cls1_ViewportCoordinatesGrid As New cls1_ViewportCoordinatesGrid()
-        cls1_ViewportCoordinatesGrid.Draw()
+        Dim grid As New cls1_ViewportCoordinatesGrid()
+        grid.Draw()
 
     End Sub
 
