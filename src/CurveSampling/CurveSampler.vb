@@ -15,8 +15,8 @@ Namespace CurveSampling
 ''' </summary>
 Module CurveSampler
 
-    Private Sub AppendPoints(ByRef pts As Point3dCollection, ByRef ptstart As Point3dCollection)
-        For Each pt As Point3d In ptstart
+    Private Sub AppendPoints(ByRef pts As Point3dCollection, ByRef morePts As Point3dCollection)
+        For Each pt As Point3d In morePts
             AddPoint(pts, pt)
         Next
     End Sub

@@ -120,11 +120,11 @@ Partial Friend Class GridSettingsForm
 		End If
 		Dim p As C3D.VolumeSurfaceProperties = CType(vol, C3D.IVolumeSurface).GetVolumeProperties()
 		Dim des As C3D.Surface = p.ComparisonSurface.GetObject(OpenMode.ForRead)
-		Dim ex As C3D.TinSurface = p.BaseSurface.GetObject(OpenMode.ForRead)
+		Dim eg As C3D.TinSurface = p.BaseSurface.GetObject(OpenMode.ForRead)
 		Dim a As Double = Val(txtAng.Text) * Math.PI / 180, org As Point3d = GridBase()
 		Dim ux As New Vector3d(Math.Cos(a), Math.Sin(a), 0), uy As New Vector3d(-Math.Sin(a), Math.Cos(a), 0)
 		' The nodes over the base surface; those off the volume surface are left out.
-		Dim pts = ex.Vertices.Select(Function(v) v.Location - org).ToList()
+		Dim pts = eg.Vertices.Select(Function(v) v.Location - org).ToList()
 		Dim u = pts.Select(Function(v) v.DotProduct(ux) / sx).ToList(), w = pts.Select(Function(v) v.DotProduct(uy) / sy).ToList()
 		Dim layer As String = EnsureLayer(txtLayer.Text), count As Integer
 		For i = Math.Ceiling(u.Min() - 0.000001) To Math.Floor(u.Max() + 0.000001)
@@ -133,12 +133,12 @@ Partial Friend Class GridSettingsForm
 				Dim diff As Double
 				Try
 					diff = vol.FindElevationAtXY(node.X, node.Y)
-				Catch exc As Autodesk.Civil.PointNotOnEntityException
+				Catch ex As Autodesk.Civil.PointNotOnEntityException
 					Continue For
 				End Try
 				Dim values As New List(Of String)
 				If chkDes.Checked Then values.Add(Format(des.FindElevationAtXY(node.X, node.Y), "0.00"))
-				If chkExist.Checked Then values.Add(Format(ex.FindElevationAtXY(node.X, node.Y), "0.00"))
+				If chkExist.Checked Then values.Add(Format(eg.FindElevationAtXY(node.X, node.Y), "0.00"))
 				If chkDiff.Checked Then values.Add(Format(diff, "0.00"))
 				WriteValues(node, a, layer, values)
 				count += 1

@@ -138,12 +138,12 @@ Friend Class TinVolumeForm
     ''' <summary>
     ''' settings is a structure passed ByRef, so any change made here reaches the caller's copy.
     ''' </summary>
-    Public Sub ConfigureProgress(ByRef settings As SurfaceData.VolumeSettings, ByRef pblevel2 As ProgressBar)
+    Public Sub ConfigureProgress(ByRef settings As SurfaceData.VolumeSettings, ByRef progressBar As ProgressBar)
         settings.SurfaceName = comboTinVol.Text
         settings.LayerName = EnsureLayer(txtTriLayer.Text)
         settings.PrefixText = If(chkPrefix.Checked, "+", "")
         settings.UseTriangles = chkTraing2dwg.Checked
-        pblevel2.Value = 0
+        progressBar.Value = 0
     End Sub
 
     Private Sub CollectElevation(ByRef sample As SurfaceData.SamplePoint, ByRef pointElev() As Double, ByRef num1 As Integer)
@@ -182,16 +182,16 @@ Friend Class TinVolumeForm
 
     ''' <summary>
     ''' pntArr, pointElevation and newCount are ByRef so updates, including a resized array, reach
-    ''' the caller; exisNum is ByVal.
+    ''' the caller; count is ByVal.
     ''' </summary>
-    Private Sub ProcessSurfaces(ByRef pntArr() As SurfaceData.SamplePoint, ByVal exisNum As Integer, ByRef pointElevation() As Double, ByRef newCount As Integer, ByVal Surface1 As Autodesk.Civil.DatabaseServices.Surface, ByVal Surface2 As Autodesk.Civil.DatabaseServices.Surface, ByRef settings As SurfaceData.VolumeSettings)
-        ' Surface1 is the base, Surface2 the comparison; a sample off either is dropped.
-        ReDim pointElevation(exisNum - 1)
+    Private Sub ProcessSurfaces(ByRef pntArr() As SurfaceData.SamplePoint, ByVal count As Integer, ByRef pointElevation() As Double, ByRef newCount As Integer, ByVal baseSurface As Autodesk.Civil.DatabaseServices.Surface, ByVal comparisonSurface As Autodesk.Civil.DatabaseServices.Surface, ByRef settings As SurfaceData.VolumeSettings)
+        ' A sample off either surface is dropped.
+        ReDim pointElevation(count - 1)
         newCount = 0
-        For i = 0 To exisNum - 1
+        For i = 0 To count - 1
             Try
-                pntArr(i).Elevation = Surface1.FindElevationAtXY(pntArr(i).X, pntArr(i).Y)
-                pntArr(i).Z = Surface2.FindElevationAtXY(pntArr(i).X, pntArr(i).Y)
+                pntArr(i).Elevation = baseSurface.FindElevationAtXY(pntArr(i).X, pntArr(i).Y)
+                pntArr(i).Z = comparisonSurface.FindElevationAtXY(pntArr(i).X, pntArr(i).Y)
             Catch ex As Autodesk.Civil.PointNotOnEntityException
                 Continue For
             End Try
@@ -204,10 +204,10 @@ Friend Class TinVolumeForm
         ReDim Preserve pointElevation(newCount - 1)
     End Sub
 
-    Private Sub ProcessSamples(ByRef pntArr() As SurfaceData.SamplePoint, ByVal exisNum As Integer, ByRef settings As SurfaceData.VolumeSettings)
-        pb1.Maximum = exisNum
+    Private Sub ProcessSamples(ByRef pntArr() As SurfaceData.SamplePoint, ByVal count As Integer, ByRef settings As SurfaceData.VolumeSettings)
+        pb1.Maximum = count
         pb1.Value = 0
-        For i = 0 To exisNum - 1
+        For i = 0 To count - 1
             AddToModelSpace(CType(CreateResult(pntArr(i), settings), Entity))
             pb1.Value = i + 1
         Next
