@@ -103,19 +103,17 @@ Public Class SortByLSOffs
         Dim scount2 As Integer = 0
 
 
-        Dim n1 As SortByLSOffs
-        Dim n2 As SortByLSOffs
+        Dim other As SortByLSOffs
 
-        n1 = Me
         ' Implicit cast: passing any object that is not a SortByLSOffs throws
         ' InvalidCastException.
-        n2 = obj
+        other = obj
 
         Dim s1() As String
         Dim s2() As String
 
-        s1 = n1.LSOffs.Split("|")
-        s2 = n2.LSOffs.Split("|")
+        s1 = LSOffs.Split("|")
+        s2 = other.LSOffs.Split("|")
 
 
         Dim sID As Integer
@@ -149,10 +147,10 @@ Public Class SortByLSOffs
             If s2.Length > sID Then lv2 = s2(sID)
             sID += 1
 
-            Dim vll As Integer = lv1.CompareTo(lv2)
+            Dim order As Integer = lv1.CompareTo(lv2)
 
-            If vll <> 0 Then
-                Return vll
+            If order <> 0 Then
+                Return order
 
             End If
         Loop
