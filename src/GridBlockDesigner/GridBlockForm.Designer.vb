@@ -9,11 +9,9 @@ Partial Class GridBlockForm
     End Sub
     'The Form overrides Dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
-        Dim disposeManaged As Boolean
-        disposeManaged = disposing
         'Do Not Delete
-        If disposeManaged AndAlso components IsNot Nothing Then components.Dispose()
-        MyBase.Dispose(disposeManaged)
+        If disposing AndAlso components IsNot Nothing Then components.Dispose()
+        MyBase.Dispose(disposing)
     End Sub
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer

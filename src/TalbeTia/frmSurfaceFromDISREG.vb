@@ -2,7 +2,7 @@ Option Compare Text
 
 Namespace TalbeTia
 ''' <summary>
-''' Dialog for building a surface from boundary, distance and regularized files; the file text boxes
+''' Dialog for building a surface from BOU, DIS and REG files; the file text boxes
 ''' and browse buttons start disabled in the designer.
 ''' </summary>
 Public Class frmSurfaceFromDISREG
