@@ -162,10 +162,10 @@ End Class
 
 
 Public Class test
-    Public Shared Sub fFillCorridorComboList(ByVal combo As CheckedListBox)
-        combo.Items.Clear()
+    Public Shared Sub fFillCorridorComboList(ByVal lst As CheckedListBox)
+        lst.Items.Clear()
         For Each id As ObjectId In CivilApplication.ActiveDocument.CorridorCollection
-            combo.Items.Add(CType(id.GetObject(OpenMode.ForRead), Corridor).Name)
+            lst.Items.Add(CType(id.GetObject(OpenMode.ForRead), Corridor).Name)
         Next
     End Sub
 End Class

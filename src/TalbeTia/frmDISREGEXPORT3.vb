@@ -34,8 +34,8 @@ Public Class frmDISREGEXPORT3
     ''' <summary>
     ''' False for a zero elevation when zero elevations are to be left out.
     ''' </summary>
-    Private Function CheckZeroElev(ByVal n As String) As Boolean
-        Return Not (chkZeroIgnore.Checked AndAlso Val(n) = 0)
+    Private Function CheckZeroElev(ByVal elevation As String) As Boolean
+        Return Not (chkZeroIgnore.Checked AndAlso Val(elevation) = 0)
     End Function
 
     Private Function checkNumValue(ByVal n As String) As Boolean
