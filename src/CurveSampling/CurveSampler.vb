@@ -69,9 +69,6 @@ Module CurveSampler
         Return SampleCurve(DirectCast(ent, Curve), factor)
     End Function
 
-    ''' <summary>
-    ''' Unlike the typed samplers, factor has no default here and must always be passed.
-    ''' </summary>
     Public Function SampleCurve(ByRef obj As Curve, ByVal factor As Double) As Point3dCollection
         Return SampleStretch(obj, 0, obj.GetDistanceAtParameter(obj.EndParam), factor)
     End Function

@@ -16,10 +16,6 @@ Namespace GridTools
 Partial Friend Class GridSettingsForm
 	Inherits System.Windows.Forms.Form
 
-	''' <summary>
-	''' GridPoint is a value type, so assignment copies it; editing a copy leaves the original
-	''' unchanged.
-	''' </summary>
 	Private Structure GridPoint
 		Dim Position As Point3d
 		Dim IsSelected As Boolean
@@ -27,9 +23,6 @@ Partial Friend Class GridSettingsForm
 		Dim Column As Integer
 		Dim Spacing As Double
 		Dim Offset As Double
-		''' <summary>
-		''' Text is Nothing, not an empty string, until assigned.
-		''' </summary>
 		Dim Text As String
 	End Structure
 	Private Structure LabelRecord
@@ -43,9 +36,6 @@ Partial Friend Class GridSettingsForm
 		Dim Rotation As Double
 	End Structure
 
-	''' <summary>
-	''' These flags start False when the form is created.
-	''' </summary>
 	Private isLoaded As Boolean
 	Private isModified As Boolean
 	Private isPicking As Boolean

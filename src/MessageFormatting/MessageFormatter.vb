@@ -2,7 +2,7 @@ Option Compare Text
 Namespace MessageFormatting
 Module MessageFormatter
     ''' <summary>
-    ''' values is a ParamArray, so callers may pass any number of values, or none.
+    ''' The values, each padded to width (a Double with three decimals), joined by separator.
     ''' </summary>
     Public Function FormatMessage(ByVal width As Integer, ByVal separator As String, ByVal ParamArray values() As Object) As String
         Dim fields As New List(Of String)

@@ -33,7 +33,6 @@ Friend Class DesignOptionsForm
 
         Dim prompt As String = vbCrLf & "Pick a space or draw it out: "
 
-        ' Upper bound 5 gives six keyword slots, indices 0 through 5.
         Dim kwds(5) As String 'create kwds array to hold keywords
 
         kwds(0) = "First corner"

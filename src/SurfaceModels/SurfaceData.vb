@@ -7,16 +7,9 @@ Imports Autodesk.AutoCAD.Geometry
 Imports Autodesk.AutoCAD.EditorInput
 
 Namespace SurfaceModels
-''' <summary>
-''' DebugEnabled is Public in a module, so every part of the project shares one flag.
-''' </summary>
 Module SurfaceData
     Public DebugEnabled As Boolean
 
-    ''' <summary>
-    ''' A structure is copied on assignment, which is why methods take it ByRef to see or make
-    ''' changes.
-    ''' </summary>
     Public Structure VolumeSettings
 
         Public SurfaceName As String
@@ -26,9 +19,6 @@ Module SurfaceData
         Public PrefixText As String
         Public IncludeErased As Boolean
         Public UseTriangles As Boolean
-        ''' <summary>
-        ''' Both bounds are 0 in a new structure until set.
-        ''' </summary>
         Public MinElevation As Double
         Public MaxElevation As Double
     End Structure
@@ -40,10 +30,6 @@ Module SurfaceData
 
     End Structure
 
-    ''' <summary>
-    ''' Array elements are changed in place, but a copy held in a local variable is not written
-    ''' back.
-    ''' </summary>
     Public Structure SamplePoint
 
         Public X As Double

@@ -105,8 +105,6 @@ Public Class SortByLSOffs
 
         Dim other As SortByLSOffs
 
-        ' Implicit cast: passing any object that is not a SortByLSOffs throws
-        ' InvalidCastException.
         other = obj
 
         Dim s1() As String

@@ -21,9 +21,6 @@ Public Class frmDISREGEXPORT2
     End Sub
 
 
-    ''' <summary>
-    ''' Holds the caller's list by reference, so changes the caller makes to it show here.
-    ''' </summary>
     Public Sub ExportSelectedItems(ByRef ResItems As SortedList(Of String, SelectedObjectItem))
         mylist = ResItems
     End Sub

@@ -119,9 +119,6 @@ Public Class frmDISREGEXPORT3
     End Sub
 
 
-    ''' <summary>
-    ''' Keeps the caller's array itself, not a copy.
-    ''' </summary>
     Public Sub SelectedObjects(ByRef oList() As ObjectId)
         mysubobjList = oList
     End Sub

@@ -99,8 +99,6 @@ Public Class frmPointsByAlignmentStaOffset
 
     Private Sub ComboAlignment_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboAlignment.SelectedIndexChanged
         Dim myAlignmentName As String = ComboAlignment.SelectedItem
-        ' A cleared selection gives Nothing, which compares equal to an empty string, so no lookup
-        ' is attempted.
         If myAlignmentName = "" Then Exit Sub
 
         ' The alignment is looked up before the isBusy check, so myAlignment follows the

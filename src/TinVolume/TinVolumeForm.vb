@@ -135,9 +135,6 @@ Friend Class TinVolumeForm
     Private Sub PromptFileName(ByRef ename As String)
     End Sub
 
-    ''' <summary>
-    ''' settings is a structure passed ByRef, so any change made here reaches the caller's copy.
-    ''' </summary>
     Public Sub ConfigureProgress(ByRef settings As SurfaceData.VolumeSettings, ByRef progressBar As ProgressBar)
         settings.SurfaceName = comboTinVol.Text
         settings.LayerName = EnsureLayer(txtTriLayer.Text)
@@ -180,10 +177,6 @@ Friend Class TinVolumeForm
 
     End Function
 
-    ''' <summary>
-    ''' pntArr, pointElevation and newCount are ByRef so updates, including a resized array, reach
-    ''' the caller; count is ByVal.
-    ''' </summary>
     Private Sub ProcessSurfaces(ByRef pntArr() As SurfaceData.SamplePoint, ByVal count As Integer, ByRef pointElevation() As Double, ByRef newCount As Integer, ByVal baseSurface As Autodesk.Civil.DatabaseServices.Surface, ByVal comparisonSurface As Autodesk.Civil.DatabaseServices.Surface, ByRef settings As SurfaceData.VolumeSettings)
         ' A sample off either surface is dropped.
         ReDim pointElevation(count - 1)

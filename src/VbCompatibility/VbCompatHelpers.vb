@@ -3,9 +3,6 @@ Imports Autodesk.Civil
 Imports AcadApp = Autodesk.AutoCAD.ApplicationServices.Application
 
 Namespace VbCompatibility
-''' <summary>
-''' Friend, so these helpers can be called only from inside this assembly.
-''' </summary>
 Friend Module VbCompatHelpers
 
 
