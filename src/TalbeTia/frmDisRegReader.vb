@@ -62,7 +62,7 @@ Public Class frmDisRegReader
         cRec = modGeneral.GetSetting("TalbeTia", "RegRed", "TypeRegPreserve", PtRegPreserve3DPoint)
         ' Cleared here so that one of the two handlers below sets it. Any saved value other than
         ' "Point" selects the Civil 3D option.
-        Me.cTypeRegPreserves = PtRegPreserveUnkown
+        Me.cTypeRegPreserves = PtRegPreserveUnknown
 
         If cRec = PtRegPreserve3DPoint Then
             Call optRegAsPoint_Click(Me, New System.EventArgs())

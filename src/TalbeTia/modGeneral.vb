@@ -19,7 +19,7 @@ Public Module modGeneral
 
     ' How the points of a .REG file are kept: as AutoCAD points or as Civil 3D points.
     Public Const ptNull As Short = 0
-    Public Const PtRegPreserveUnkown As String = "Unknown"
+    Public Const PtRegPreserveUnknown As String = "Unknown"
     Public Const PtRegPreserve3DPoint As String = "Point"
     Public Const PtRegPreservePoint As String = "C3DPoint"
 
